@@ -1,0 +1,54 @@
+Partial Class frm_buchen
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btn_abbrechen As System.Windows.Forms.Button
+    Friend WithEvents btn1 As System.Windows.Forms.Button
+    Friend WithEvents btn2 As System.Windows.Forms.Button
+    Friend WithEvents btn18 As System.Windows.Forms.Button
+    Friend WithEvents btn17 As System.Windows.Forms.Button
+    Friend WithEvents btn16 As System.Windows.Forms.Button
+    Friend WithEvents btn15 As System.Windows.Forms.Button
+    Friend WithEvents btn14 As System.Windows.Forms.Button
+    Friend WithEvents btn13 As System.Windows.Forms.Button
+    Friend WithEvents btn12 As System.Windows.Forms.Button
+    Friend WithEvents btn11 As System.Windows.Forms.Button
+    Friend WithEvents btn10 As System.Windows.Forms.Button
+    Friend WithEvents btn9 As System.Windows.Forms.Button
+    Friend WithEvents btn8 As System.Windows.Forms.Button
+    Friend WithEvents btn7 As System.Windows.Forms.Button
+    Friend WithEvents btn6 As System.Windows.Forms.Button
+    Friend WithEvents btn5 As System.Windows.Forms.Button
+    Friend WithEvents btn4 As System.Windows.Forms.Button
+    Friend WithEvents btn3 As System.Windows.Forms.Button
+    Friend WithEvents lbl_Titel As System.Windows.Forms.Label
+    Friend WithEvents ListBox_Buchung As System.Windows.Forms.ListBox
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents btn_Ebene4 As System.Windows.Forms.Button
+    Friend WithEvents btn_Ebene1 As System.Windows.Forms.Button
+    Friend WithEvents btn_Ebene3 As System.Windows.Forms.Button
+    Friend WithEvents btn_fertig As System.Windows.Forms.Button
+    Friend WithEvents btn_Ebene2 As System.Windows.Forms.Button
+    Friend WithEvents ListBox_Artikel As System.Windows.Forms.ListBox
+    Friend WithEvents Panel_Barcode As System.Windows.Forms.Panel
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Button_BarcodeSchliessen As System.Windows.Forms.Button
+    Friend WithEvents textbox_Barcode As System.Windows.Forms.TextBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Panel_Sitzplatz As System.Windows.Forms.Panel
+    Friend WithEvents btn_AlleZeigen As System.Windows.Forms.Button
+    Friend WithEvents btn_Platz10 As System.Windows.Forms.Button
+    Friend WithEvents btn_Platz9 As System.Windows.Forms.Button
+    Friend WithEvents btn_Platz8 As System.Windows.Forms.Button
+    Friend WithEvents btn_Platz7 As System.Windows.Forms.Button
+    Friend WithEvents btn_Platz6 As System.Windows.Forms.Button
+    Friend WithEvents btn_Platz5 As System.Windows.Forms.Button
+    Friend WithEvents btn_Platz4 As System.Windows.Forms.Button
+    Friend WithEvents btn_Platz3 As System.Windows.Forms.Button
+    Friend WithEvents btn_Platz2 As System.Windows.Forms.Button
+    Friend WithEvents btn_Platz1 As System.Windows.Forms.Button
+    Friend WithEvents btn_Platz0 As System.Windows.Forms.Button
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Panel_Aenderungen As System.Windows.Forms.Panel
+    Friend WithEvents btn_Handschriftlich As System.Windows.Forms.Button
+End Class
