@@ -502,7 +502,9 @@ Public Class frm_Hauptform
 
             .Handshake = Ports.Handshake.None
             .RtsEnable = False
-            .ReceivedBytesThreshold = 9
+            ' Mono's SerialPort throws NotImplementedException on this setter; it only steers the
+            ' DataReceived event, which is not used here.
+            If Type.GetType("Mono.Runtime") Is Nothing Then .ReceivedBytesThreshold = 9
             .NewLine = vbCr
             .ReadTimeout = 3000
         End With

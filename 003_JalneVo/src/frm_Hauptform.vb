@@ -262,7 +262,7 @@ Public Class frm_Hauptform
         'Settings laden
         Resultat = LadeSettingsTCP()
         ' Each loader returns "" on success. Anything else jumps to the error path, which shows
-        ' GlobalCommError rather than Resultat.
+        ' that text.
         If Resultat <> "" Then GoTo Errorhandler
         ProgressBar1.Value += 1
 
@@ -351,7 +351,7 @@ Errorhandler:
         Cursor.Current = Cursors.Default
         btn_Tischuebersicht.Text = "Start / Tischübersicht"
 
-        lbl_Fehlermeldung.Text = GlobalCommError
+        lbl_Fehlermeldung.Text = If(Resultat <> "", Resultat, GlobalCommError)
         lbl_Fehlermeldung.Visible = True
         lbl_Fehlermeldung.BackColor = Color.Red
         lbl_Fehlermeldung.ForeColor = Color.Yellow

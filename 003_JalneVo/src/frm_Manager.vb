@@ -32,9 +32,9 @@ Public Class frm_Manager
         Me.Enabled = False
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
         STATUS = EntsperreAlleTische()
-        ' An empty status means success; any other text shows the shared error message instead.
+        ' An empty status means success; any other text is the error message.
         If STATUS <> "" Then
-            MsgBox(GlobalCommError)
+            MsgBox(STATUS)
             System.Windows.Forms.Cursor.Current = Cursors.Default
             Me.Enabled = True
         Else

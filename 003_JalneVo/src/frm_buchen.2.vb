@@ -53,7 +53,7 @@ Partial Public Class frm_buchen
 
     End Sub
 
-    Private Sub frm_buchen_Activated(sender As Object, e As EventArgs)
+    Private Sub frm_buchen_Activated(sender As Object, e As EventArgs) Handles Me.Activated
 
         btn_focus.Focus()
 
@@ -62,7 +62,7 @@ Partial Public Class frm_buchen
     ''' <summary>
     ''' Resets the panels so the next opening of this form starts with the touch keys in view.
     ''' </summary>
-    Private Sub frm_buchen_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub frm_buchen_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
 
         Panel_Aenderungen.Visible = False
         ListBox_Buchung.Enabled = True
@@ -76,7 +76,7 @@ Partial Public Class frm_buchen
 
     End Sub
 
-    Private Sub frm_buchen_Load(sender As Object, e As EventArgs)
+    Private Sub frm_buchen_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         ' Prüfen ob Display die richtige Bildschirmauflösung hat
         Dim ScreenSize As Size = SystemInformation.PrimaryMonitorSize

@@ -43,8 +43,8 @@ Partial Public Class frm_buchen
 
     Private lastPoint As Point
     Private pdraw As Boolean
-    Private cl As Color
-    Private w As Integer
+    Private cl As Color = Color.Black
+    Private w As Integer = 4
 
     '==========Hilfsvariablen=============
     Private AktuellePDAEbene As Integer               'Wichtig für die Navigation innerhalb der Kassenmodule

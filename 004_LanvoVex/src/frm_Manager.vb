@@ -24,7 +24,7 @@ Public Class frm_Manager
         Dim ErrorStatus As String
         ErrorStatus = EntsperreAlleTische()
         If ErrorStatus <> "" Then
-            MsgBox(GlobalCommError)
+            MsgBox(ErrorStatus)
             Cursor.Current = Cursors.Default
             Enabled = True
         Else

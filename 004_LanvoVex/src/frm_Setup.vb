@@ -99,7 +99,7 @@ Public Class frm_Setup
       lbl_status.BackColor = Color.YellowGreen
       lbl_status.ForeColor = Color.Black
     Else
-      lbl_status.Text = mdl_Hauptmodul.GlobalCommError
+      lbl_status.Text = Empfangsdaten.Fehlermeldung
       lbl_status.BackColor = Color.Red
       lbl_status.ForeColor = Color.Yellow
     End If

@@ -133,7 +133,7 @@ Public Class frm_Tischuebersicht
                 If Tischliste(x).belegt = True Then
                     ' Example: Summe 12.5 gives "12.50", padded to "0000012.50"; only the last 8
                     ' characters, "00012.50", are kept.
-                    ZwischenString = Right("00000" + FormatNumber(Tischliste(x).Summe, 2), 8)
+                    ZwischenString = Strings.Right("00000" + FormatNumber(Tischliste(x).Summe, 2), 8)
                     ListBox_Tische.Items.Add(x.ToString("0000") + " | " + ZwischenString + " | " + Tischliste(x).Name)
                 End If
 
@@ -334,8 +334,10 @@ Public Class frm_Tischuebersicht
         Me.Enabled = True
         Cursor.Current() = System.Windows.Forms.Cursors.Default()
         ' View codes 6 to 9 stand for plans 1 to 4, the same scheme as LetzterGrafischerTischplan.
-        ' The arrow handling in PictureBox1_MouseDown computes neighbouring plans from this value.
+        ' LetzterGrafischerTischplan keeps the plan shown. The arrow handling in PictureBox1_MouseDown
+        ' computes neighbouring plans from it, as the lists overwrite this value.
         ProgrammSettings.ArtDerTischAnsicht = 5 + Plan
+        LetzterGrafischerTischplan = 5 + Plan
         If ObjektVorhanden = False Then
             System.Windows.Forms.MessageBox.Show("Dieser Tischplan ist leer!", "Kein Tischplan vorhanden.", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.None, System.Windows.Forms.MessageBoxDefaultButton.Button1)
         End If
@@ -385,14 +387,14 @@ Public Class frm_Tischuebersicht
                             Case "PFEIL LINKS"
                                 ' Code minus 6 is the previous plan: code 8 (plan 3) leads to plan
                                 ' 2. The guard keeps the target at plan 1 or higher.
-                                If ProgrammSettings.ArtDerTischAnsicht > 6 Then
-                                    Call GrafischenTischplanAnzeigen(ProgrammSettings.ArtDerTischAnsicht - 6)
+                                If LetzterGrafischerTischplan > 6 Then
+                                    Call GrafischenTischplanAnzeigen(LetzterGrafischerTischplan - 6)
                                 End If
                             Case "PFEIL RECHTS"
                                 ' Code minus 4 is the next plan: code 7 (plan 2) leads to plan 3.
                                 ' The guard keeps the target at plan 4 or lower.
-                                If ProgrammSettings.ArtDerTischAnsicht < 9 Then
-                                    Call GrafischenTischplanAnzeigen(ProgrammSettings.ArtDerTischAnsicht - 4)
+                                If LetzterGrafischerTischplan < 9 Then
+                                    Call GrafischenTischplanAnzeigen(LetzterGrafischerTischplan - 4)
                                 End If
                             Case "PFEIL OBEN"
                                 Call RefreshTischAnsicht(sender, e)
@@ -591,7 +593,7 @@ Public Class frm_Tischuebersicht
             Dim ZwischenString As String = ""
             For x As Integer = 1 To 2000
                 If Tischliste(x).belegt = True Then
-                    ZwischenString = Right("00000" + FormatNumber(Tischliste(x).Summe, 2), 8)
+                    ZwischenString = Strings.Right("00000" + FormatNumber(Tischliste(x).Summe, 2), 8)
                     ListBox_Tische.Items.Add(x.ToString("0000") + " | " + ZwischenString + " | " + Tischliste(x).Name)
                 End If
 
@@ -645,7 +647,7 @@ Public Class frm_Tischuebersicht
             ' The name and regular-guest lists include any entry with a name. The occupied and
             ' own-table lists filter on the belegt flag instead.
             If Trim(Tischliste(x).Name) <> "" Then
-                ZwischenString = Right("00000" + FormatNumber(Tischliste(x).Summe, 2), 8)
+                ZwischenString = Strings.Right("00000" + FormatNumber(Tischliste(x).Summe, 2), 8)
                 ListBox_Tische.Items.Add(x.ToString("0000") + " | " + ZwischenString + " | " + Tischliste(x).Name)
             End If
         Next
@@ -674,7 +676,7 @@ Public Class frm_Tischuebersicht
         Dim ZwischenString As String = ""
         For x As Integer = 1 To 2000
             If Trim(Tischliste(x).Name) <> "" Then
-                ZwischenString = Right("00000" + FormatNumber(Tischliste(x).Summe, 2), 8)
+                ZwischenString = Strings.Right("00000" + FormatNumber(Tischliste(x).Summe, 2), 8)
                 ListBox_Tische.Items.Add(x.ToString("0000") + " | " + ZwischenString + " | " + Tischliste(x).Name)
             End If
         Next
@@ -704,7 +706,7 @@ Public Class frm_Tischuebersicht
         Dim ZwischenString As String = ""
         For x As Integer = 1 To 2000
             If Tischliste(x).belegt = True Then
-                ZwischenString = Right("00000" + FormatNumber(Tischliste(x).Summe, 2), 8)
+                ZwischenString = Strings.Right("00000" + FormatNumber(Tischliste(x).Summe, 2), 8)
                 ListBox_Tische.Items.Add(x.ToString("0000") + " | " + ZwischenString + " | " + Tischliste(x).Name)
             End If
 
@@ -735,7 +737,7 @@ Public Class frm_Tischuebersicht
         Dim ZwischenString As String = ""
         For x As Integer = 1 To 2000
             If Tischliste(x).belegt = True Then
-                ZwischenString = Right("00000" + FormatNumber(Tischliste(x).Summe, 2), 8)
+                ZwischenString = Strings.Right("00000" + FormatNumber(Tischliste(x).Summe, 2), 8)
                 ListBox_Tische.Items.Add(x.ToString("0000") + " | " + ZwischenString + " | " + Tischliste(x).Name)
             End If
 

@@ -216,7 +216,7 @@ Partial Public Class frm_buchen
         ' Quantity mode and price mode are told apart only by the label prefix. btn_Menge_Click
         ' sets "Menge ändern für ...", and ZeigePreisAenderung sets "Preis für ...". Changing
         ' either text changes the branch taken here.
-        If Left(lbl_preiseingeben.Text, 5) = "Menge" Then
+        If Strings.Left(lbl_preiseingeben.Text, 5) = "Menge" Then
             'Mengen-Änderung
             If IsNumeric(TextBox_preis.Text) Then
                 TischArtikelListe(AktiveBuchungsID).Menge = TextBox_preis.Text

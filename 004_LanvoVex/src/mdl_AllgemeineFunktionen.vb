@@ -65,7 +65,7 @@ Module mdl_AllgemeineFunktionen
             ipadr = System.Net.IPAddress.Parse(ProgrammSettings.Serveradresse)
         Catch
             receivedMessage = "COMFEHLER"
-            GlobalCommError = "IP-Adresse " & ProgrammSettings.Serveradresse & " ist nicht inkorrekt!"
+            GlobalCommError = "IP-Adresse " & ProgrammSettings.Serveradresse & " ist inkorrekt!"
             If KommunikationsHinweis = True Then
                 If frm_buchen.Visible Then
                     frm_buchen.Panel_sendenempfangen.Visible = False
@@ -208,7 +208,7 @@ NochmalCOMVersuch:
     End Function
     Public Sub warte(ByVal Sekunden As Double)
 
-        Dim Millisekunden As Double = Sekunden / 100000
+        Dim Millisekunden As Double = Sekunden / 86400
         Dim Startzeit As Double = DateTime.Now.ToOADate
         Do While DateTime.Now.ToOADate < Startzeit + Millisekunden
             Application.DoEvents()

@@ -493,6 +493,8 @@ Public Class frm_hauptform
             .StopBits = CType(My.Settings.comstopbits, IO.Ports.StopBits)
             .Handshake = IO.Ports.Handshake.None
             .RtsEnable = False
+            ' Mono's SerialPort throws NotImplementedException on this setter; it only steers the
+            ' DataReceived event, which is not used here.
             .ReceivedBytesThreshold = 9
             .NewLine = vbCr
             .ReadTimeout = 3000

@@ -43,6 +43,138 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+        Public Property Lizenzcode() As String
+            Get
+                Return CType(Me("Lizenzcode"),String)
+            End Get
+            Set
+                Me("Lizenzcode") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("False")>  _
+        Public Property Handelskassenmodus() As Boolean
+            Get
+                Return CType(Me("Handelskassenmodus"),Boolean)
+            End Get
+            Set
+                Me("Handelskassenmodus") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("6")>  _
+        Public Property LetzterGrafischerTischplan() As Integer
+            Get
+                Return CType(Me("LetzterGrafischerTischplan"),Integer)
+            End Get
+            Set
+                Me("LetzterGrafischerTischplan") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("5")>  _
+        Public Property LetzterNumerischerTischplan() As Integer
+            Get
+                Return CType(Me("LetzterNumerischerTischplan"),Integer)
+            End Get
+            Set
+                Me("LetzterNumerischerTischplan") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("TABLET01")>  _
+        Public Property GeraeteID() As String
+            Get
+                Return CType(Me("GeraeteID"),String)
+            End Get
+            Set
+                Me("GeraeteID") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("127.0.0.1")>  _
+        Public Property Serveradresse() As String
+            Get
+                Return CType(Me("Serveradresse"),String)
+            End Get
+            Set
+                Me("Serveradresse") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("5555")>  _
+        Public Property Portnummer() As Integer
+            Get
+                Return CType(Me("Portnummer"),Integer)
+            End Get
+            Set
+                Me("Portnummer") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("10")>  _
+        Public Property TCPTimeout() As Integer
+            Get
+                Return CType(Me("TCPTimeout"),Integer)
+            End Get
+            Set
+                Me("TCPTimeout") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("False")>  _
+        Public Property ZweimalVersuchen() As Boolean
+            Get
+                Return CType(Me("ZweimalVersuchen"),Boolean)
+            End Get
+            Set
+                Me("ZweimalVersuchen") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("False")>  _
+        Public Property AlternativeNavigation() As Boolean
+            Get
+                Return CType(Me("AlternativeNavigation"),Boolean)
+            End Get
+            Set
+                Me("AlternativeNavigation") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("False")>  _
+        Public Property KommunikationsHinweis() As Boolean
+            Get
+                Return CType(Me("KommunikationsHinweis"),Boolean)
+            End Get
+            Set
+                Me("KommunikationsHinweis") = value
+            End Set
+        End Property
     End Class
 End Namespace
 
