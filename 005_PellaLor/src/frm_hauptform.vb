@@ -495,7 +495,7 @@ Public Class frm_hauptform
             .RtsEnable = False
             ' Mono's SerialPort throws NotImplementedException on this setter; it only steers the
             ' DataReceived event, which is not used here.
-            .ReceivedBytesThreshold = 9
+            If Type.GetType("Mono.Runtime") Is Nothing Then .ReceivedBytesThreshold = 9
             .NewLine = vbCr
             .ReadTimeout = 3000
 
