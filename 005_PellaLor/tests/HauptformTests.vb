@@ -116,10 +116,11 @@ Public Class HauptformTests
         Klick(f.lbl_vollbild)
         Assert.Equal(FormBorderStyle.None, f.FormBorderStyle)
         Assert.Equal("Fenster", f.lbl_vollbild.Text)
+        Settings.Reload()
+        Assert.True(Settings.IsVollbild)
         Klick(f.lbl_vollbild)
         Assert.Equal(FormBorderStyle.SizableToolWindow, f.FormBorderStyle)
-        Settings.Reload()
-        Assert.False(Settings.IsVollbild)
+        Assert.Equal("Vollbild", f.lbl_vollbild.Text)
     End Sub
 
     <Fact> Public Sub Clear_leert_Sendepuffer_und_Kredite()
