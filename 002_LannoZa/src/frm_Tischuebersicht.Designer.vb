@@ -39,24 +39,24 @@ Partial Class frm_Tischuebersicht
         '
         'ColumnHeader_Nummer
         '
-        Me.ColumnHeader_Nummer.Text = "Tisch"
-        Me.ColumnHeader_Nummer.Width = 40
+        Me.ColumnHeader_Nummer.Text = "Nr"
+        Me.ColumnHeader_Nummer.Width = 36
         '
         'ColumnHeader_Name
         '
         Me.ColumnHeader_Name.Text = "Name"
-        Me.ColumnHeader_Name.Width = 80
+        Me.ColumnHeader_Name.Width = 74
         '
         'ColumnHeader_Summe
         '
         Me.ColumnHeader_Summe.Text = "Summe"
         Me.ColumnHeader_Summe.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.ColumnHeader_Summe.Width = 60
+        Me.ColumnHeader_Summe.Width = 56
         '
         'ColumnHeader_belegt
         '
         Me.ColumnHeader_belegt.Text = "belegt"
-        Me.ColumnHeader_belegt.Width = 55
+        Me.ColumnHeader_belegt.Width = 50
         '
         'btn_beenden
         '

@@ -84,7 +84,8 @@ Module mdl_AllgemeineFunktionen
         Dim BatteryLifePercent As Byte
     End Structure
 
-    ' The size in pixels that frm_Hauptform's designer lays its controls out for.
+    ' The size in pixels that frm_Hauptform's controls are laid out for: the designer's, until
+    ' ResizeControls scales them to the form.
     Public FensterBreite As Integer = 240
     Public FensterHoehe As Integer = 400
 
@@ -121,7 +122,7 @@ Module mdl_AllgemeineFunktionen
         ' The hardware address of the first network adapter that has one.
         For Each Adapter As NetworkInformation.NetworkInterface In NetworkInformation.NetworkInterface.GetAllNetworkInterfaces()
             Dim Adresse As String = Adapter.GetPhysicalAddress().ToString()
-            If Adresse <> "" And Adresse.Trim("0"c) <> "" Then Return Adresse
+            If Adresse.Trim("0"c) <> "" Then Return Adresse
         Next
         Return ""
     End Function
@@ -156,6 +157,10 @@ Module mdl_AllgemeineFunktionen
                     Antwort = Antwort & System.Text.Encoding.GetEncoding(1252).GetString(Puffer, 0, Anzahl)
                 Loop Until Anzahl = 0 Or InStr(Antwort, "|#") > 0
             End Using
+            If InStr(Antwort, "|#") = 0 Then
+                GlobalCommError = "Antwort der Kasse unvollständig"
+                Return "COMFEHLER"
+            End If
         Catch
             Select Case Err.Number
                 Case 57 : GlobalCommError = "Kasse ist beschäftigt"
@@ -397,22 +402,16 @@ Module mdl_AllgemeineFunktionen
 
     Public Sub StelleAtomZeit()
         ' Sets the device clock to the register's date and time; a failure is shown on the main form.
-        Dim Fehler As String = ""
-        Dim Antwort As String = TCPSenden("#" & ProgrammSettings.GeraeteID & "|CMD_GETTIME|#")
-        If Antwort = "COMFEHLER" Then
-            Fehler = GlobalCommError
-        Else
-            EmpfangeneDatenAufteilen(Antwort)
-            Fehler = Empfangsdaten.Fehlermeldung
-            If Fehler = "" Then
-                Try
-                    Dim Kassenzeit As Date = Date.Parse(Empfangsdaten.VALUE)
-                    Today = Kassenzeit
-                    TimeOfDay = Kassenzeit
-                Catch ex As Exception
-                    Fehler = "Uhrzeit nicht gestellt: " & ex.Message
-                End Try
-            End If
+        Dim Fehler As String = HoleDaten("GETTIME")
+        If Fehler = "" Then
+            Try
+                Dim Kassenzeit As Date = Date.Parse(Empfangsdaten.VALUE)
+                Today = Kassenzeit
+                TimeOfDay = Kassenzeit
+            Catch
+                ' Mono's Visual Basic runtime can't set the clock (PlatformNotSupportedException).
+                Fehler = "Uhrzeit nicht gestellt"
+            End Try
         End If
         If Fehler <> "" Then
             frm_Hauptform.lbl_Fehlermeldung.Text = Fehler

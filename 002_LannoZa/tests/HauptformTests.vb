@@ -141,7 +141,8 @@ Public Class HauptformTests
             Assert.Contains("Hardware-ID nicht registriert: " & DeviceHardwareID(), k.Ausgabe())
             f.Close()
         End Using
-        ' 600 tables on the register: a warning, and loading goes on.
+        ' Tables 1..600 on the register (the helper appends the text as a line, so a second line
+        ' follows); less the regular guests' accounts 501..503 that makes 597: a warning, and loading goes on.
         Using k = KasseStandIn.Starte(DeviceHardwareID() & vbLf & "TISCHE" & vbTab & "600")
             Dim f = Starte(k.Port)
             Dim warnung As String = ""
@@ -151,7 +152,7 @@ Public Class HauptformTests
                                                  End Sub)
             Anmelden(f, "1111")
             f.btn_Tischuebersicht.PerformClick()
-            Assert.Equal("Zu viele Tische (599)", warnung)
+            Assert.Equal("Zu viele Tische (596)", warnung)
             f.Close()
         End Using
     End Sub
@@ -191,7 +192,8 @@ Public Class HauptformTests
             Dim f = Starte(k.Port)
             Dim vorher As Date = Now
             StelleAtomZeit()
-            Assert.Equal("Uhrzeit nicht gestellt: " & New PlatformNotSupportedException().Message, f.lbl_Fehlermeldung.Text)
+            Assert.True(Math.Abs((Date.Parse(Empfangsdaten.VALUE) - vorher).TotalSeconds) < 60)
+            Assert.Equal("Uhrzeit nicht gestellt", f.lbl_Fehlermeldung.Text)
             Assert.True(Math.Abs((Now - vorher).TotalSeconds) < 60)
             f.Close()
         End Using

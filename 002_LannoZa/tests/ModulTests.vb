@@ -20,9 +20,10 @@ Public Class ModulTests
         ProgrammSettings.Serveradresse = "bonitserver"
         Assert.Equal("COMFEHLER", TCPSenden("#PDA1|CMD_CONNECTIONTEST|#"))
         Assert.Equal("IP-Adresse bonitserver ist nicht korrekt!", GlobalCommError)
-        ' A register that closes without "|#" ends the wait with what came.
-        Dim anfrage = EinmalKasse("#OK")
-        Assert.Equal("#OK", TCPSenden("#PDA1|CMD_CONNECTIONTEST|#"))
+        ' A register that closes without "|#" ends the wait: the reply is incomplete.
+        Dim anfrage = EinmalKasse("#PDA1|OK")
+        Assert.Equal("COMFEHLER", TCPSenden("#PDA1|CMD_CONNECTIONTEST|#"))
+        Assert.Equal("Antwort der Kasse unvollständig", GlobalCommError)
         Assert.Equal("#PDA1|CMD_CONNECTIONTEST|#", anfrage())
     End Sub
 

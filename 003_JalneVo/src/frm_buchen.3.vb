@@ -442,6 +442,7 @@ Partial Public Class frm_buchen
 
             ' The form is disabled for the whole settlement. Every exit that leaves the form open
             ' sets Me.Enabled back to True.
+            ' Exits that close it enable it first too: Mono ignores Close() on a disabled form.
             Case 3
 
 
@@ -518,6 +519,7 @@ Partial Public Class frm_buchen
 
                     Cursor.Current = Cursors.Default
 
+                    Me.Enabled = True
                     Me.Close()
                     frm_Tischuebersicht.Enabled = True
                     Exit Sub
@@ -560,6 +562,7 @@ Partial Public Class frm_buchen
                                 Sperrfehler = SperreTisch(Tischnummer, "False")
                                 If Sperrfehler <> "" Then MsgBox(Sperrfehler)
                                 Cursor.Current = Cursors.Default
+                                Me.Enabled = True
                                 Me.Close()
                                 frm_Tischuebersicht.Enabled = True
                                 Exit Sub
@@ -585,6 +588,7 @@ Partial Public Class frm_buchen
                                 AnzahlOrOption = 0
                                 MsgBox("Prozentabzüge nur über 0% und bis 100% möglich. Tisch wird nur gespeichert, jedoch nicht abgerechnet!")
                                 Cursor.Current = Cursors.Default
+                                Me.Enabled = True
                                 Me.Close()
                                 frm_Tischuebersicht.Enabled = True
                                 Exit Sub
@@ -596,6 +600,7 @@ Partial Public Class frm_buchen
                             Sperrfehler = SperreTisch(Tischnummer, "False")
                             If Sperrfehler <> "" Then MsgBox(Sperrfehler)
                             Cursor.Current = Cursors.Default
+                            Me.Enabled = True
                             Me.Close()
                             frm_Tischuebersicht.Enabled = True
                             Exit Sub
@@ -633,6 +638,7 @@ Partial Public Class frm_buchen
                     ' The form closes even when the settlement reported an error.
                     GlobalGesamtSumme = 0
                     Cursor.Current = Cursors.Default
+                    Me.Enabled = True
                     Me.Close()
                     frm_Tischuebersicht.Enabled = True
                     ' A value of -1 in EinmalNichtNachUnterTischFragen stores this table in

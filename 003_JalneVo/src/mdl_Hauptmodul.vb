@@ -176,7 +176,7 @@ Module mdl_Hauptmodul
     Public Tischliste(2000) As TischStruktur
     Public TischArtikelListe(MaxArtikelAufTischEver) As TischArtikelStruktur
     Public Artikelliste() As ArtikelStruktur
-    Public TischplanElemente() As TischplanElementStruktur
+    Public TischplanElemente(200) As TischplanElementStruktur
     Public PDAEbenen() As EbeneStruktur
     Public MenueEbenen(4) As Integer
     Public PDAFlexXTasten() As TasteStruktur
@@ -222,8 +222,9 @@ Module mdl_Hauptmodul
     Public GewaehlteModifikation As String = ""
     Public FolgeArtikelNummernInListe(1000) As String
     Public FolgeArtikelBezeichnungenInListe(1000) As String
-    Public Speisenfolgen(10) As String
-    Public Allergene(20) As String
+    'Gänge 1..10 (wie Speisenfolge der Artikel) und Allergencodes 1..20 (wie AllergeneInfo der Artikel)
+    Public Speisenfolgen() As String = {"", "1", "2", "3", "4", "5", "6", "7", "8", "9", "10"}
+    Public Allergene() As String = {"", "A", "B", "C", "D", "E", "F", "G", "H", "L", "M", "N", "O", "P", "R", "", "", "", "", "", ""}
 
     Public NummernEingabe_Titel, NummernEingabe_AbbruchButton, NummernEingabe_OKButton As String
     Public NummernEingabe_RueckgabeString As String = ""

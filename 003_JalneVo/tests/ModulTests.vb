@@ -3,7 +3,7 @@ Imports System.Net.Sockets
 
 <Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
 
-' Antwortet auf jede Anfrage mit der nächsten vorgegebenen Antwort (leer = Verbindung hart trennen).
+' Antwortet auf jede Anfrage mit der nächsten vorgegebenen Antwort (leer = Verbindung ungelesen trennen).
 Public Class AntwortServer
     Implements IDisposable
     Private ReadOnly listener As New TcpListener(IPAddress.Loopback, 0)
@@ -15,18 +15,21 @@ Public Class AntwortServer
             Sub()
                 Try
                     For i = 0 To Integer.MaxValue
-                        Using c As TcpClient = listener.AcceptTcpClient()
-                            Dim s = c.GetStream(), buf(65535) As Byte, anfrage = "", n As Integer
+                        Dim c As Socket = listener.AcceptSocket()
+                        Dim a = antworten(Math.Min(i, antworten.Length - 1)), anfrage = "", buf(65535) As Byte, n As Integer
+                        If a = "" Then
+                            ' ungelesen hart trennen: der Client bekommt "Connection reset by peer"
+                            Threading.Thread.Sleep(200)
+                            c.LingerState = New LingerOption(True, 0)
+                        Else
                             Do
-                                n = s.Read(buf, 0, buf.Length)
+                                n = c.Receive(buf)
                                 anfrage &= Cp1252.GetString(buf, 0, n)
                             Loop Until n = 0 OrElse anfrage.EndsWith("|#")
-                            SyncLock Anfragen : Anfragen.Add(anfrage) : End SyncLock
-                            Dim a = antworten(Math.Min(i, antworten.Length - 1))
-                            If a = "" Then c.LingerState = New LingerOption(True, 0) : Continue For
-                            Dim b = Cp1252.GetBytes(a)
-                            s.Write(b, 0, b.Length)
-                        End Using
+                            c.Send(Cp1252.GetBytes(a))
+                        End If
+                        SyncLock Anfragen : Anfragen.Add(anfrage) : End SyncLock
+                        c.Close()
                     Next
                 Catch
                 End Try

@@ -196,18 +196,20 @@ Public Class HauptformTests
         Assert.True(f.btn_Manager.Enabled)
         TCPSenden("#DEVICE02|CMD_OPENTABLE|USER=2|TABLE=15|#")
         Dim m = Forms.frm_Manager
-        Dim ausgabe As String = "", aktuell As String = "", knopf As String = ""
+        Dim ausgabe As String = "", laeuft As String = "", schritte As Integer, knopf As String = ""
         BeimZeigen(m, Sub()
                           m.btn_Entsperren.PerformClick()
                           ausgabe = m.lbl_Ausgabe.Text
+                          ' the test loop runs until its button is pressed again
                           Dim stopp As New Timer With {.Interval = 800}
                           AddHandler stopp.Tick, Sub()
                                                      stopp.Enabled = False
+                                                     laeuft = m.lbl_status.Text
+                                                     schritte = m.ProgressBar1.Value
                                                      m.btn_Verbindungstest.PerformClick()
                                                  End Sub
                           stopp.Enabled = True
                           m.btn_Verbindungstest.PerformClick()
-                          aktuell = m.Label_maximal.Text
                           knopf = m.btn_Verbindungstest.Text
                       End Sub)
         f.btn_Manager.PerformClick()
@@ -215,7 +217,8 @@ Public Class HauptformTests
         Dim n = Text.RegularExpressions.Regex.Match(Kasse.Ausgabe(), "Alle Tische entsperrt \((\d+)\)").Groups(1).Value
         Assert.NotEqual("0", n)
         Assert.Equal("Es wurden " & n & " Tische entsperrt", ausgabe)
-        Assert.Matches("^[1-9]\d* ms$", aktuell)
+        Assert.Equal("Verbindungstest (4kb) läuft ...", laeuft)
+        Assert.True(schritte > 1)
         Assert.Equal("Verbindungstest starten", knopf)
         f.Close()
     End Sub
