@@ -22,10 +22,15 @@ Public Class StartTests
         Assert.Equal("2222", mdl_Datenbank.Bediener(2).AnmeldeCode1)
     End Sub
 
+    ' Without a window manager (Xvfb) X never shows a window minimised, so the Load handler runs here
+    ' before the form has a window.
     <Fact>
     Sub Minimiert_startet_das_Fenster_minimiert()
         Einstellungen.minimiert = True
-        Assert.Equal(FormWindowState.Minimized, Hauptform().WindowState)
+        PririLor.My.MyProject.Forms.frm_Hauptform = Nothing
+        Dim Form As frm_Hauptform = PririLor.My.MyProject.Forms.frm_Hauptform
+        GetType(frm_Hauptform).GetMethod("frm_Hauptform_Load", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Form, {Nothing, EventArgs.Empty})
+        Assert.Equal(FormWindowState.Minimized, Form.WindowState)
     End Sub
 
     ' A manager gets every right; a block clears them afterwards, also for a manager.

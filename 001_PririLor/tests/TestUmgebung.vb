@@ -94,13 +94,18 @@ Public Class Leitung
         Anlage.Open()
     End Sub
 
-    ' What 001 sent since the last call.
+    ' What 001 sent since the last call (Mono's ReadExisting waits when nothing is there).
     Function Empfangen() As String
-        Return Anlage.ReadExisting()
+        Dim Text As String = ""
+        While Anlage.BytesToRead > 0
+            Text &= Anlage.ReadExisting()
+        End While
+        Return Text
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Anlage.Close()
         Socat.Kill()
+        Process.Start(New ProcessStartInfo("rm", "-rf " & Ordner) With {.UseShellExecute = False}).WaitForExit()
     End Sub
 End Class

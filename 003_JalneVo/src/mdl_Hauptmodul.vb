@@ -1,8 +1,3 @@
-Option Explicit On
-
-Imports System.Net
-Imports System.Net.Sockets
-
 Module mdl_Hauptmodul
 
     'Grenzen: Positionen auf einem Tisch, Preisebenen und Zahlarten (Tasten Pnnn / Znnn gehen bis 999)
@@ -248,8 +243,8 @@ Module mdl_Hauptmodul
     'Hardware-ID des Geräts: Rechnername und erste Netzwerkkarte, als Prüfsumme
     Public Function DeviceHardwareID() As String
         Dim Kennung As String = Environment.MachineName
-        For Each nic In NetworkInformation.NetworkInterface.GetAllNetworkInterfaces().OrderBy(Function(n) n.Id)
-            If nic.NetworkInterfaceType <> NetworkInformation.NetworkInterfaceType.Loopback AndAlso nic.GetPhysicalAddress().GetAddressBytes().Length > 0 Then
+        For Each nic In System.Net.NetworkInformation.NetworkInterface.GetAllNetworkInterfaces().OrderBy(Function(n) n.Id)
+            If nic.NetworkInterfaceType <> System.Net.NetworkInformation.NetworkInterfaceType.Loopback AndAlso nic.GetPhysicalAddress().GetAddressBytes().Length > 0 Then
                 Kennung &= nic.GetPhysicalAddress().ToString()
                 Exit For
             End If
@@ -259,11 +254,15 @@ Module mdl_Hauptmodul
         End Using
     End Function
 
+    'erste IPv4-Adresse einer aktiven Netzwerkkarte
     Public Function LokaleIP() As String
-        For Each adresse In Dns.GetHostAddresses(Dns.GetHostName())
-            If adresse.AddressFamily = AddressFamily.InterNetwork AndAlso Not IPAddress.IsLoopback(adresse) Then Return adresse.ToString()
+        For Each nic In System.Net.NetworkInformation.NetworkInterface.GetAllNetworkInterfaces()
+            If nic.OperationalStatus <> System.Net.NetworkInformation.OperationalStatus.Up OrElse nic.NetworkInterfaceType = System.Net.NetworkInformation.NetworkInterfaceType.Loopback Then Continue For
+            For Each adresse In nic.GetIPProperties().UnicastAddresses
+                If adresse.Address.AddressFamily = System.Net.Sockets.AddressFamily.InterNetwork Then Return adresse.Address.ToString()
+            Next
         Next
-        Return IPAddress.Loopback.ToString()
+        Return System.Net.IPAddress.Loopback.ToString()
     End Function
 
     Public Sub LadeSettings()
@@ -293,12 +292,12 @@ End Module
 
 'Verbindungsaufbau zur Kasse mit Zeitlimit
 Public Class cliConnector
-    Public Function Connect(ByVal endpoint As IPEndPoint, ByVal TimeoutMS As Integer) As TcpClient
-        Dim client As New TcpClient
+    Public Function Connect(ByVal endpoint As System.Net.IPEndPoint, ByVal TimeoutMS As Integer) As System.Net.Sockets.TcpClient
+        Dim client As New System.Net.Sockets.TcpClient
         Dim verbindung As IAsyncResult = client.BeginConnect(endpoint.Address, endpoint.Port, Nothing, Nothing)
         If Not verbindung.AsyncWaitHandle.WaitOne(TimeoutMS) Then
             client.Close()
-            Throw New SocketException(SocketError.TimedOut)
+            Throw New System.Net.Sockets.SocketException(System.Net.Sockets.SocketError.TimedOut)
         End If
         client.EndConnect(verbindung)
         Return client

@@ -1,6 +1,3 @@
-Imports System.Net
-Imports System.Net.Sockets
-
 <Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
 
 ' Antwortet auf jede Anfrage mit der nächsten vorgegebenen Antwort (leer = Verbindung ungelesen trennen).

@@ -291,6 +291,7 @@ Partial Class frm_buchen
         Me.btn_minusmenge.Name = "btn_minusmenge"
         Me.btn_minusmenge.Size = New System.Drawing.Size(254, 80)
         Me.btn_minusmenge.Text = "-"
+        Me.btn_minusmenge.Visible = False
         '
         'btn_plusmenge
         '
@@ -299,6 +300,7 @@ Partial Class frm_buchen
         Me.btn_plusmenge.Name = "btn_plusmenge"
         Me.btn_plusmenge.Size = New System.Drawing.Size(254, 80)
         Me.btn_plusmenge.Text = "+"
+        Me.btn_plusmenge.Visible = False
         '
         'btn_preisok
         '
@@ -1242,6 +1244,7 @@ Partial Class frm_buchen
         Me.ResumeLayout(False)
 
     End Sub
+
 
 
     Friend WithEvents btn_abbrechen As System.Windows.Forms.Button
