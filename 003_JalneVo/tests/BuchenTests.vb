@@ -435,6 +435,9 @@ Public Class BuchenTests
                        Assert.True(F.Panel_Allergiker.Visible)
                        Assert.Contains("Bier 0,5", F.ListBox_Allergiker.Items.Cast(Of String)())
                        Assert.DoesNotContain("Cola 0,33", F.ListBox_Allergiker.Items.Cast(Of String)())
+                       F.ComboBox_Allergiker1.SelectedItem = "A"   ' ohne Gluten
+                       Assert.Contains("Kaffee", F.ListBox_Allergiker.Items.Cast(Of String)())
+                       Assert.DoesNotContain("Bier 0,5", F.ListBox_Allergiker.Items.Cast(Of String)())
                        F.btn_allergikerAbbrechen.PerformClick()
                        Druecke("Barcodescanner")
                        Assert.True(F.Panel_Barcode.Visible)
