@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ' Die Buchungsmaske frm_buchen gegen die Kasse (stubs/Kasse), im Demomodus: Anmeldung und Laden wie frm_Hauptform,
 ' Tisch öffnen wie frm_Tischuebersicht (Opentable, dann der Standardinstanz ShowDialog); die Schritte laufen im
 ' offenen Dialog, Meldungsfenster werden aus dem Dialog heraus beantwortet.
@@ -302,7 +300,7 @@ Public Class BuchenTests
                        Assert.True(F.PictureBox_Handschriftlich.Bounds.Contains(F.btn_Speichern.Bounds))
                        Assert.True(F.Panel_handschriftlich.Controls.GetChildIndex(F.btn_Speichern) < F.Panel_handschriftlich.Controls.GetChildIndex(F.PictureBox_Handschriftlich))
                        Maus("Down", 100, 100) : Maus("Move", 300, 100) : Maus("Up", 300, 100)
-                       Assert.Equal(Color.Black.ToArgb(), CType(F.PictureBox_Handschriftlich.Image, Bitmap).GetPixel(200, 100).ToArgb())
+                       Assert.Equal(Color.Black.ToArgb(), CType(F.PictureBox_Handschriftlich.Image, Bitmap).GetPixel(200, 101).ToArgb())   ' Stift schwarz, 4 breit
                        F.btn_loeschen.PerformClick()
                        Assert.Equal(Color.White.ToArgb(), CType(F.PictureBox_Handschriftlich.Image, Bitmap).GetPixel(200, 100).ToArgb())
                        Maus("Down", 50, 400) : Maus("Move", 50, 600) : Maus("Up", 50, 600)
