@@ -30,7 +30,6 @@ Partial Class frm_Hauptform
         Me.Label5 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.PictureBox_XX = New System.Windows.Forms.PictureBox()
-        Me.lbl_Copyright = New System.Windows.Forms.Label()
         Me.lbl_Version = New System.Windows.Forms.Label()
         Me.lbl_Benutzerkennungeingeben = New System.Windows.Forms.Label()
         Me.TextBox_Benutzerkennung = New System.Windows.Forms.TextBox()
@@ -64,7 +63,6 @@ Partial Class frm_Hauptform
         Me.Panel1.Controls.Add(Me.Panel_sendenempfangen)
         Me.Panel1.Controls.Add(Me.Label3)
         Me.Panel1.Controls.Add(Me.PictureBox_XX)
-        Me.Panel1.Controls.Add(Me.lbl_Copyright)
         Me.Panel1.Controls.Add(Me.lbl_Version)
         Me.Panel1.Location = New System.Drawing.Point(-1, -1)
         Me.Panel1.Name = "Panel1"
@@ -138,16 +136,6 @@ Partial Class frm_Hauptform
         Me.PictureBox_XX.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
         Me.PictureBox_XX.TabIndex = 81
         Me.PictureBox_XX.TabStop = False
-        '
-        'lbl_Copyright
-        '
-        Me.lbl_Copyright.Font = New System.Drawing.Font("Tahoma", 11.0!, System.Drawing.FontStyle.Bold)
-        Me.lbl_Copyright.ForeColor = System.Drawing.Color.Black
-        Me.lbl_Copyright.Location = New System.Drawing.Point(357, 46)
-        Me.lbl_Copyright.Name = "lbl_Copyright"
-        Me.lbl_Copyright.Size = New System.Drawing.Size(237, 22)
-        Me.lbl_Copyright.TabIndex = 80
-        Me.lbl_Copyright.Text = "©2014 torlevia.at Software"
         '
         'lbl_Version
         '
@@ -420,7 +408,7 @@ Partial Class frm_Hauptform
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frm_Hauptform"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
-        Me.Text = "TorleVia FlexX Tablet"
+        Me.Text = "LanvoVex"
         Me.Panel1.ResumeLayout(False)
         Me.Panel_sendenempfangen.ResumeLayout(False)
         CType(Me.PictureBox_XX, System.ComponentModel.ISupportInitialize).EndInit()
@@ -435,7 +423,6 @@ Partial Class frm_Hauptform
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents PictureBox_XX As System.Windows.Forms.PictureBox
-    Friend WithEvents lbl_Copyright As System.Windows.Forms.Label
     Friend WithEvents lbl_Version As System.Windows.Forms.Label
     Friend WithEvents lbl_Benutzerkennungeingeben As System.Windows.Forms.Label
     Friend WithEvents TextBox_Benutzerkennung As System.Windows.Forms.TextBox

@@ -1,7 +1,6 @@
 Public Class frm_Hauptform
 
     Private Sub frm_Hauptform_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        lbl_Copyright.Text = Chr(169) & Now.Year.ToString & " torlevia.at Software"
         lbl_Version.Text = "Release 08.05.2020 (Rev.004)"
         LadeSettings()
         DeviceHardwareID = ErmittleDeviceHardwareID()

@@ -208,7 +208,7 @@ NochmalCOMVersuch:
     End Function
     Public Sub warte(ByVal Sekunden As Double)
 
-        Dim Millisekunden As Double = Sekunden / 86400
+        Dim Millisekunden As Double = Sekunden / 100000
         Dim Startzeit As Double = DateTime.Now.ToOADate
         Do While DateTime.Now.ToOADate < Startzeit + Millisekunden
             Application.DoEvents()

@@ -199,8 +199,9 @@ Module mdl_Hauptmodul
     Public NavigationsTiefe As Integer
     Public FolgeArtikelNummernInListe(1000) As String
     Public FolgeArtikelBezeichnungenInListe(1000) As String
-    Public Speisenfolgen(10) As String
-    Public Allergene(20) As String
+    'Gänge 1..10 (wie Speisenfolge der Artikel) und Allergencodes 1..20 (wie AllergeneInfo der Artikel)
+    Public Speisenfolgen() As String = {"", "1", "2", "3", "4", "5", "6", "7", "8", "9", "10"}
+    Public Allergene() As String = {"", "A", "B", "C", "D", "E", "F", "G", "H", "L", "M", "N", "O", "P", "R", "", "", "", "", "", ""}
 
     Public GlobalCommError As String = ""
     Public KommunikationsHinweis As Boolean

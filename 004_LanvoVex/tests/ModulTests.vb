@@ -8,6 +8,7 @@ Public Class ModulTests
         Kasse = f.Kasse
         ProgrammSettings = New Einstellungen With {.GeraeteID = "TABLET01", .Serveradresse = "127.0.0.1", .Portnummer = Kasse.Port, .TCPTimeout = 10}
         KommunikationsHinweis = False
+        DeviceHardwareID = ErmittleDeviceHardwareID()   ' as the main form's Load sets it
         EmpfangeneDatenAufteilen(TCPSenden("#TABLET01|CMD_USERLOGIN|VALUE=1111|#"))
         HoleBedienerInfosAusXMLDaten(Empfangsdaten.DATA)
     End Sub

@@ -70,7 +70,7 @@ Namespace My
         
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("47201")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("5555")>  _
         Public Property Portnummer() As Integer
             Get
                 Return CType(Me("Portnummer"),Integer)
