@@ -65,7 +65,7 @@ Module mdl_AllgemeineFunktionen
             ipadr = System.Net.IPAddress.Parse(ProgrammSettings.Serveradresse)
         Catch
             receivedMessage = "COMFEHLER"
-            GlobalCommError = "IP-Adresse " & ProgrammSettings.Serveradresse & " ist inkorrekt!"
+            GlobalCommError = "IP-Adresse " & ProgrammSettings.Serveradresse & " ist nicht inkorrekt!"
             If KommunikationsHinweis = True Then
                 If frm_buchen.Visible Then
                     frm_buchen.Panel_sendenempfangen.Visible = False

@@ -118,7 +118,7 @@ Public Class ModulTests
     Public Sub TCPSenden_Fehlerwege()
         ProgrammSettings.Serveradresse = "kasse"
         Assert.Equal("COMFEHLER", TCPSenden("#TABLET01|CMD_CONNECTIONTEST|#"))
-        Assert.Equal("IP-Adresse kasse ist inkorrekt!", GlobalCommError)
+        Assert.Equal("IP-Adresse kasse ist nicht inkorrekt!", GlobalCommError)
         ProgrammSettings.Serveradresse = "127.0.0.1"
 
         ProgrammSettings.Portnummer = FreierPort()
