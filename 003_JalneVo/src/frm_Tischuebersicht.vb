@@ -360,7 +360,9 @@ Public Class frm_Tischuebersicht
 
         ' The view code for graphical plans is 5 + Plan, so plans 1 to 4 give 6 to 9. The arrow
         ' navigation in PictureBox1_MouseDown reverses this mapping.
+        ' LetzterGrafischerTischplan keeps the plan shown for the arrows, as the lists overwrite ArtDerTischAnsicht.
         ProgrammSettings.ArtDerTischAnsicht = 5 + Plan
+        LetzterGrafischerTischplan = 5 + Plan
 
         If Not TischplanVorhanden Then
             MessageBox.Show("Dieser Tischplan ist leer!", "Kein Tischplan vorhanden.", MessageBoxButtons.OK, MessageBoxIcon.None, MessageBoxDefaultButton.Button1)
@@ -426,14 +428,14 @@ Public Class frm_Tischuebersicht
                             Case "PFEIL LINKS"
                                 ' The left arrow goes to the previous plan, but only above plan 1.
                                 ' Example: view code 8 (plan 3) leads to plan 2.
-                                If ProgrammSettings.ArtDerTischAnsicht > 6 Then
-                                    GrafischenTischplanAnzeigen(ProgrammSettings.ArtDerTischAnsicht - 5 - 1)
+                                If LetzterGrafischerTischplan > 6 Then
+                                    GrafischenTischplanAnzeigen(LetzterGrafischerTischplan - 5 - 1)
                                 End If
                             Case "PFEIL RECHTS"
                                 ' The right arrow goes to the next plan, but only below plan 4.
                                 ' Example: view code 7 (plan 2) leads to plan 3.
-                                If ProgrammSettings.ArtDerTischAnsicht < 9 Then
-                                    GrafischenTischplanAnzeigen(ProgrammSettings.ArtDerTischAnsicht - 5 + 1)
+                                If LetzterGrafischerTischplan < 9 Then
+                                    GrafischenTischplanAnzeigen(LetzterGrafischerTischplan - 5 + 1)
                                 End If
                             Case "PFEIL OBEN", "PFEIL UNTEN"
                                 RefreshTischAnsicht(sender, e)

@@ -74,7 +74,7 @@ Partial Public Class frm_buchen
     Private EinmalNichtNachUnterTischFragen As Integer 'Wird als Hilfsvariable gebraucht      bedeutet: Wenn = True, dann keine Nachfrage ob es wichtige Unteres_Element_Modifikationen gibt
 
     Private Modifikator_Vorwahl As String             'Wird als Hilfsvariable gebraucht  Hält die Vorwahl der Multiplikation  ("2x" "2" "-3" etc)
-    Private Modifikator_Multiplikator As Double       'Wird als Hilfsvariable gebraucht  Hält den Wert der Multiplikation
+    Private Modifikator_Multiplikator As Double = 1   'Wird als Hilfsvariable gebraucht  Hält den Wert der Multiplikation
 
     ' Einstellungen für Artikelinformation nach Buchung
     Private ZeigeAlsNaechstesArtikelInformation As Boolean    'Wenn = True, dann wird nach einer Buchung das PB_Information Einstellungsfeld angezeigt

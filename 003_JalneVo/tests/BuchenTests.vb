@@ -291,6 +291,18 @@ Public Class BuchenTests
     End Sub
 
     <Fact>
+    Public Sub Direkt_gewaehlter_Modifikator_bucht_Menge_1()
+        Formulare.frm_buchen = Nothing   ' die erste Buchungsmaske nach dem Start, ohne mit/mehr/weniger davor
+        Oeffne(12, Sub()
+                       Druecke("Speisen")
+                       Druecke("Schnitzel")
+                       F.ListBox_Modifikationen.SelectedIndex = 2
+                       F.btn_fertig.PerformClick()
+                   End Sub)
+        Assert.Contains("Journal Tisch 12 Platz 0 (TABLET01, Anna): 1 x extra Sauce [M12]", kasse.Ausgabe())
+    End Sub
+
+    <Fact>
     Public Sub Handschriftliche_Notiz_zeichnen_loeschen_speichern()
         Oeffne(11, Sub()
                        Druecke("Speisen")

@@ -44,6 +44,13 @@ Public Class TischuebersichtTests
         Assert.Contains(TischplanElemente, Function(t) t.Tischnummer = 29)
         KlickeAufPlan("PFEIL LINKS")
         Assert.Equal(6, ProgrammSettings.ArtDerTischAnsicht)
+        ' Nach einer Liste führt der Pfeil zum Plan neben dem zuletzt gezeigten (eine Fehlermeldung wird geschlossen)
+        ue.btn_belegteTische.PerformClick()
+        Using zu As New Timer With {.Interval = 100, .Enabled = True}
+            AddHandler zu.Tick, Sub() Application.OpenForms.Cast(Of Form)().Where(Function(w) w.Modal).ToList().ForEach(Sub(w) w.Close())
+            KlickeAufPlan("PFEIL RECHTS")
+        End Using
+        Assert.Equal(7, ProgrammSettings.ArtDerTischAnsicht)
         ue.btn_plan3.PerformClick()
         Assert.Equal(8, ProgrammSettings.ArtDerTischAnsicht)
         Assert.Equal(8, LetzterGrafischerTischplan)
