@@ -48,6 +48,8 @@ Public Class frm_Setup
     ' The back button stays disabled until the test ends. Both exits below re-enable it.
     btn_beenden.Enabled = False
     ProgrammSettings.Serveradresse = TextBox_Servername.Text
+    ' A port that is not a number is replaced by the stored one before it is used.
+    If Not Integer.TryParse(TextBox_Portnummer.Text, Nothing) Then TextBox_Portnummer.Text = ProgrammSettings.Portnummer.ToString
     ProgrammSettings.Portnummer = TextBox_Portnummer.Text
     ' Any ID that is not exactly 8 characters is replaced before it is stored and sent.
     If ComboBox_DeviceID.Text.Length <> 8 Then ComboBox_DeviceID.Text = "TABLET01"

@@ -545,6 +545,10 @@ Public Class frm_Tischuebersicht
     End Sub
 
     Private Sub btn_Infobeleg_Click(sender As System.Object, e As System.EventArgs) Handles btn_Infobeleg.Click
+        ' The bare text "Infobeleg" means no table is chosen, as in btn_oeffnen_Click.
+        If Trim(btn_Infobeleg.Text) = "Infobeleg" Then
+            Exit Sub
+        End If
         Cursor.Current() = System.Windows.Forms.Cursors.WaitCursor()
         ' DoEvents lets the wait cursor appear before the print call blocks.
         System.Windows.Forms.Application.DoEvents()
@@ -567,8 +571,9 @@ Public Class frm_Tischuebersicht
         btn_Infobeleg.Text = "Infobeleg"
         btn_Infobeleg.Tag = ""
         btn_Infobeleg.Enabled = False
-        ' Both buttons end up enabled, but with the bare texts set above the text check in
-        ' btn_oeffnen_Click and btn_ok_Click makes them do nothing until a table number is chosen.
+        ' Both buttons end up enabled, but with the bare texts set above the text checks in
+        ' btn_oeffnen_Click, btn_ok_Click and btn_Infobeleg_Click make them do nothing until a
+        ' table number is chosen.
         btn_oeffnen.Enabled = True
         btn_Infobeleg.Enabled = True
     End Sub

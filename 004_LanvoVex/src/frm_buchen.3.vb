@@ -118,6 +118,10 @@ Partial Public Class frm_buchen
 
 #End Region
 
+    ' The key fonts are made once and shared by all keys, not made anew on every refresh.
+    Private TastenSchrift As New Font("Tahoma", 20, FontStyle.Regular)
+    Private TextfeldSchrift As New Font("Tahoma", 20, FontStyle.Bold)
+
     Public Sub ZeigeTouchScreenTasten(ByVal Ebene As Integer)
         Dim FunktionAusfuehren As Boolean
         Dim IndexOffset As Integer
@@ -167,7 +171,7 @@ Partial Public Class frm_buchen
                 End If
                 ctlControl.Height = 80
                 ctlControl.Width = 260
-                ctlControl.Font = New Font("Tahoma", 20, FontStyle.Regular)
+                ctlControl.Font = TastenSchrift
                 If PDAFlexXTasten(IndexOffset + Reihe).DoppeltGrosseTasten Then
                     ctlControl.Height = 166 ' doppelte Höhe
                 Else
@@ -184,7 +188,7 @@ Partial Public Class frm_buchen
                     End If
                 End If
                 If PDAFlexXTasten(IndexOffset + Reihe).Funktionsunterart = "Textfeld" Then
-                    ctlControl.Font = New Font("Tahoma", 20, FontStyle.Bold)
+                    ctlControl.Font = TextfeldSchrift
                     ctlControl.BackColor = Color.White
                     ' A text field spans two key widths.
                     ctlControl.Width = 526

@@ -134,11 +134,12 @@ Partial Public Class frm_buchen
                         Dim NeuerTisch As Integer
                         Dim sZieltischEingabe As String
                         sZieltischEingabe = InputBox("Bitte Zieltischnummer eingeben:", "Zieltisch:")
-                        ' Cancelling InputBox returns "". Signs, slashes and decimal separators
-                        ' are refused, so CInt only receives a whole number other than 0.
+                        ' Cancelling InputBox returns "". Signs, slashes, decimal separators and
+                        ' numbers beyond Integer are refused, so CInt only receives a whole number
+                        ' other than 0.
                         If Not IsNumeric(sZieltischEingabe) Or sZieltischEingabe = "" Or sZieltischEingabe = "0" Or _
                             InStr(sZieltischEingabe, "-") <> 0 Or InStr(sZieltischEingabe, "/") <> 0 Or InStr(sZieltischEingabe, "-") <> 0 Or InStr(sZieltischEingabe, ".") <> 0 Or _
-                            InStr(sZieltischEingabe, ",") <> 0 Then
+                            InStr(sZieltischEingabe, ",") <> 0 Or Not Integer.TryParse(sZieltischEingabe, NeuerTisch) Then
                             MsgBox("Zieltischnummer ungültig!", MsgBoxStyle.Critical, "ungültig")
                             Exit Sub
                         End If
@@ -263,9 +264,9 @@ Partial Public Class frm_buchen
 
                     Case "Tisch Splitten"
                         Dim einTischoderMehrBelegt As Boolean = False
-                        ' Splitting opens only if one of the first 10 booking entries has a
+                        ' Splitting opens only if one of the loaded booking entries has a
                         ' quantity other than 0.
-                        For macher As Integer = 1 To 10
+                        For macher As Integer = 1 To MaxArtikelAufTischLoaded
                             If TischArtikelListe(macher).Menge <> 0 Then
                                 einTischoderMehrBelegt = True
                                 Exit For
@@ -452,10 +453,10 @@ Partial Public Class frm_buchen
                             If ZimmerErgebnis = "1" Then
                                 ZimmerNummerEingabe = ""
                                 frm_ZimmerAuswahl.ShowDialog()
-                                ' Cancelling the room selection ends without billing.
+                                ' Cancelling the room selection saves the table and ends without billing.
                                 If ZimmerNummerEingabe = "" Then
                                     MsgBox("Ohne Zimmerauswahl ist keine Abrechnung auf diese Zahlungsart möglich. Tisch wird nur gespeichert, jedoch nicht abgeschlossen!")
-                                    ZimmerErgebnis = SperreTisch(Tischnummer, False)
+                                    ZimmerErgebnis = SendTable(Tischnummer)
                                     If ZimmerErgebnis <> "" Then MsgBox(ZimmerErgebnis)
                                     Cursor.Current = Cursors.Default
                                     Close()
@@ -474,12 +475,14 @@ Partial Public Class frm_buchen
                             NummernEingabe_OKButton = "Prozentabzug verbuchen"
                             frm_Nummerneingabe.ShowDialog()
                             ' Percentages from 0 to 100 inclusive are accepted. Any other input
-                            ' closes the form without billing.
+                            ' saves the table and closes the form without billing.
                             If IsNumeric(NummernEingabe_RueckgabeString) Then
                                 prozente = CDbl(NummernEingabe_RueckgabeString)
                                 If prozente < 0 Or prozente > 100 Then
                                     prozente = 0
                                     MsgBox("Prozentabzüge nur über 0% und bis 100% möglich. Tisch wird nur gespeichert, jedoch nicht abgerechnet!")
+                                    Dim SendeErgebnis As String = SendTable(Tischnummer)
+                                    If SendeErgebnis <> "" Then MsgBox(SendeErgebnis)
                                     Cursor.Current = Cursors.Default
                                     Close()
                                     frm_Tischuebersicht.Enabled = True
@@ -489,7 +492,7 @@ Partial Public Class frm_buchen
                                 prozente = 0
                                 MsgBox("Ohne Prozenteingabe keine Abrechnung auf diese Zahlungsart möglich. Tisch wird nur gespeichert, jedoch nicht abgerechnet!")
                                 Dim SperrErgebnis As String
-                                SperrErgebnis = SperreTisch(Tischnummer, False)
+                                SperrErgebnis = SendTable(Tischnummer)
                                 If SperrErgebnis <> "" Then MsgBox(SperrErgebnis)
                                 Cursor.Current = Cursors.Default
                                 Close()

@@ -111,7 +111,7 @@ Partial Public Class frm_buchen
                     Bezeichnung = Strings.Left(Unterteiler & Statuscode & TischArtikelListe(TempListIndex).Bezeichnung & Space(20), 20) & " "
                     ' Price formatted to two decimals and right-aligned in six characters, so 8.5
                     ' gets two leading spaces.
-                    Preis = Strings.Right(Space(6) & FormatNumber(TischArtikelListe(TempListIndex).Preis, 2), 6)
+                    Preis = FormatNumber(TischArtikelListe(TempListIndex).Preis, 2).PadLeft(6)
                     If (TischArtikelListe(TempListIndex).Zusatztext <> "") Then
                         Bezeichnung = Strings.Left(Bezeichnung, 20) & "+"
                     End If
@@ -139,7 +139,7 @@ Partial Public Class frm_buchen
                                 Menge = "## "
                             End If
                             Bezeichnung = Strings.Left(Unterteiler & Statuscode & TischArtikelListe(TempListIndex2).Bezeichnung & Space(19), 19) & " "
-                            Preis = Strings.Right(FormatNumber(TischArtikelListe(TempListIndex2).Preis, 2), 6)
+                            Preis = FormatNumber(TischArtikelListe(TempListIndex2).Preis, 2).PadLeft(6)
                             ListBox_Buchung.Items.Add("   " & Menge & Bezeichnung & Preis)
                             BuchungsID(TempBuchungsIDCounter) = TischArtikelListe(TempListIndex2).InterneID
                             TempBuchungsIDCounter += 1
@@ -186,6 +186,13 @@ Partial Public Class frm_buchen
         If (HauptArtikelIndex = -2) Then
             FolgeartikelFlag = True
             HauptArtikelIndex = -1
+        End If
+
+        ' An empty group is set to "1" in the catalog itself, so the message shows once and the
+        ' CInt calls below do not fail on an empty string.
+        If (Artikelliste(ArtikelIndex).Artikelgruppe = "") Then
+            MsgBox("Artikelgruppe für diesen Artikel nicht definiert!")
+            Artikelliste(ArtikelIndex).Artikelgruppe = "1"
         End If
 
         If (AktuellePreisebene > 0) Then
@@ -279,13 +286,6 @@ Partial Public Class frm_buchen
         TischArtikelListe(MaxArtikelAufTischLoaded + 1).Zusatztext = Artikelliste(ArtikelIndex).Zusatztext
         TischArtikelListe(MaxArtikelAufTischLoaded + 1).Speisenfolge = Artikelliste(ArtikelIndex).Speisenfolge
 
-        ' An empty group is set to "1" in the catalog itself, so the message shows once and the
-        ' CInt below does not fail on an empty string.
-        If (Artikelliste(ArtikelIndex).Artikelgruppe = "") Then
-            MsgBox("Artikelgruppe für diesen Artikel nicht definiert!")
-            Artikelliste(ArtikelIndex).Artikelgruppe = "1"
-        End If
-
         TischArtikelListe(MaxArtikelAufTischLoaded + 1).Artikelgruppe = CInt(Artikelliste(ArtikelIndex).Artikelgruppe)
         TischArtikelListe(MaxArtikelAufTischLoaded + 1).Drucker1 = Artikelliste(ArtikelIndex).Bondrucker1
         TischArtikelListe(MaxArtikelAufTischLoaded + 1).Drucker2 = Artikelliste(ArtikelIndex).Bondrucker2
@@ -340,6 +340,12 @@ Partial Public Class frm_buchen
                     Exit For
                 End If
             Next
+        End If
+        ' A number missing from the catalog books nothing; an empty group is handled as in Bucheartikel.
+        If (Artikelindex = 0) Then Exit Sub
+        If (Artikelliste(Artikelindex).Artikelgruppe = "") Then
+            MsgBox("Artikelgruppe für diesen Artikel nicht definiert!")
+            Artikelliste(Artikelindex).Artikelgruppe = "1"
         End If
         TischArtikelListe(HauptArtikelIndex).Modifyer = True
         TischArtikelListe(MaxArtikelAufTischLoaded + 1).Preis = Artikelliste(Artikelindex).Preis1

@@ -233,8 +233,9 @@ Partial Public Class frm_buchen
 
                 If ModArtNummer = Artikelliste(ArtikelIndex).Artikelnummer Then
                     ListBox_Modifikationen.Items.Add(Artikelliste(ArtikelIndex).Artikelbezeichnung)
-                    FolgeArtikelNummernInListe(i) = Artikelliste(ArtikelIndex).Artikelnummer
-                    FolgeArtikelBezeichnungenInListe(i) = Artikelliste(ArtikelIndex).Artikelbezeichnung
+                    ' The lookup arrays follow the list box rows, which skip numbers not in the catalog.
+                    FolgeArtikelNummernInListe(ListBox_Modifikationen.Items.Count - 1) = Artikelliste(ArtikelIndex).Artikelnummer
+                    FolgeArtikelBezeichnungenInListe(ListBox_Modifikationen.Items.Count - 1) = Artikelliste(ArtikelIndex).Artikelbezeichnung
                 End If
 
             Next
@@ -450,7 +451,7 @@ Partial Public Class frm_buchen
                 ArtikelString = Strings.Left(FolgeArtikelString & UnSplittString & TischArtikelListe(ArtikelDatenSatz).Bezeichnung & Strings.Space(20), 20) & " "
                 ' The price is right-aligned in 6 characters, for example "12.50" becomes "
                 ' 12.50".
-                PreisString = Strings.Right(Strings.Space(6) & Strings.FormatNumber(TischArtikelListe(ArtikelDatenSatz).Preis, 2), 6)
+                PreisString = Strings.FormatNumber(TischArtikelListe(ArtikelDatenSatz).Preis, 2).PadLeft(6)
                 ListBox_Splitt.Items.Add(Anzahlressource & ArtikelString & PreisString)
                 ' BuchungsID maps each ListBox_Splitt row index, from 0, to the booking's
                 ' InterneID; the closing sum row has no entry.
@@ -482,7 +483,7 @@ Partial Public Class frm_buchen
                                 End If
 
                                 ArtikelString = Strings.Left(FolgeArtikelString & UnSplittString & TischArtikelListe(FolgeArtikelIndex).Bezeichnung & Strings.Space(19), 19) & " "
-                                PreisString = Strings.Right(Strings.FormatNumber(TischArtikelListe(FolgeArtikelIndex).Preis, 2), 6)
+                                PreisString = Strings.FormatNumber(TischArtikelListe(FolgeArtikelIndex).Preis, 2).PadLeft(6)
                                 ListBox_Splitt.Items.Add("   " & Anzahlressource & ArtikelString & PreisString)
                                 BuchungsID(ZeilenAdresse) = TischArtikelListe(FolgeArtikelIndex).InterneID
                                 ZeilenAdresse = ZeilenAdresse + 1

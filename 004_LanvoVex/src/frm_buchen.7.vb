@@ -248,7 +248,8 @@ Partial Public Class frm_buchen
         Panel_Inputbox.Width = Panel_Touchtasten.Width
         Panel_Inputbox.Visible = True
         TextBox_preis.Text = TischArtikelListe(AktiveBuchungsID).Menge.ToString
-        TextBox_preis.Enabled = True
+        ' Only staff who may void can type a quantity; everyone else uses plus and minus.
+        TextBox_preis.Enabled = PDABediener.StornoRecht Or PDABediener.ManagerRecht
         lbl_preiseingeben.Text = "Menge ändern für " & TischArtikelListe(AktiveBuchungsID).Bezeichnung
         lbl_preiseingabe.Text = "Aktuelle Menge: " & TischArtikelListe(AktiveBuchungsID).Menge.ToString
         btn_preisok.Focus()
@@ -326,6 +327,7 @@ Partial Public Class frm_buchen
         For indexArray = 0 To fileLenght - 1
             byteArray(indexArray) = CByte(mfleArray.ReadByte())
         Next indexArray
+        mfleArray.Close()
         Return Convert.ToBase64String(byteArray, 0, byteArray.GetUpperBound(0))
     End Function
    
@@ -360,9 +362,9 @@ Partial Public Class frm_buchen
         Dim intAllgCount As Integer
         ListBox_Allergiker.Items.Clear()
         For intAllgCount = 1 To MaxArtikelAnzahlLoaded
-            ' Articles without allergen info are never listed. InStr returns 1 for an empty search
-            ' text, so while either box is empty no article is listed.
-            If InStr(Artikelliste(intAllgCount).AllergeneInfo, ComboBox_Allergiker1.Text) = 0 And InStr(Artikelliste(intAllgCount).AllergeneInfo, ComboBox_Allergiker2.Text) = 0 And Artikelliste(intAllgCount).AllergeneInfo <> "" Then
+            ' Articles without allergen info are never listed. An empty box filters nothing, as
+            ' InStr would find an empty search text in every article.
+            If (ComboBox_Allergiker1.Text = "" Or InStr(Artikelliste(intAllgCount).AllergeneInfo, ComboBox_Allergiker1.Text) = 0) And (ComboBox_Allergiker2.Text = "" Or InStr(Artikelliste(intAllgCount).AllergeneInfo, ComboBox_Allergiker2.Text) = 0) And Artikelliste(intAllgCount).AllergeneInfo <> "" Then
                 ListBox_Allergiker.Items.Add(Artikelliste(intAllgCount).Artikelbezeichnung)
             End If
         Next
@@ -379,9 +381,9 @@ Partial Public Class frm_buchen
         intGefundenerArtikel = 0
         If e.KeyCode = Keys.Enter Then
             For intArtCount = 1 To MaxArtikelAnzahlLoaded
-                ' A scan matches if it occurs anywhere within an article's EAN text or equals its
-                ' Artikelnummer exactly. The first match in list order wins.
-                If InStr(Artikelliste(intArtCount).EAN, textbox_Barcode.Text) <> 0 Or textbox_Barcode.Text = Artikelliste(intArtCount).Artikelnummer Then
+                ' A non-empty scan matches if it equals an article's EAN or its Artikelnummer
+                ' exactly. The first match in list order wins.
+                If textbox_Barcode.Text <> "" And (textbox_Barcode.Text = Artikelliste(intArtCount).EAN Or textbox_Barcode.Text = Artikelliste(intArtCount).Artikelnummer) Then
                     intGefundenerArtikel = intArtCount
                     textbox_Barcode.Text = ""
                     Exit For 'Artikel gefunden
@@ -469,9 +471,9 @@ Partial Public Class frm_buchen
         Panel_Sitzplatz.Visible = False
         ListBox_Artikel.Visible = False
         intMinMenge = False
-        ' Only slots 1 to 10 are checked; the split view opens only if one of them has a non-zero
+        ' Every loaded slot is checked; the split view opens only if one of them has a non-zero
         ' quantity.
-        For intCountSplitt = 1 To 10
+        For intCountSplitt = 1 To MaxArtikelAufTischLoaded
             If TischArtikelListe(intCountSplitt).Menge <> 0 Then
                 intMinMenge = True
                 Exit For
@@ -525,8 +527,10 @@ Partial Public Class frm_buchen
             Using g As Graphics = Graphics.FromImage(PictureBox_Handschriftlich.Image)
                 ' A dot is drawn at the last point as well as the line, so thick strokes get round
                 ' joints. w \ 2 centres it; with w = 6 the ellipse starts 3 pixels up and left.
-                g.FillEllipse(New SolidBrush(cl), lastPoint.X - w \ 2, lastPoint.Y - w \ 2, w, w)
-                g.DrawLine(New Pen(cl, w), lastPoint, e.Location)
+                Using Pinsel As New SolidBrush(cl), Stift As New Pen(cl, w)
+                    g.FillEllipse(Pinsel, lastPoint.X - w \ 2, lastPoint.Y - w \ 2, w, w)
+                    g.DrawLine(Stift, lastPoint, e.Location)
+                End Using
                 lastPoint = e.Location
             End Using
             PictureBox_Handschriftlich.Refresh()
@@ -574,10 +578,9 @@ Partial Public Class frm_buchen
                 MsgBox(Empfangsdaten.Fehlermeldung)
             End If
             ' The image name is derived from table and booking ID. For table 12 and booking 5 it
-            ' is "B12_5". It is stored whenever a reply arrived, after any server error has been
-            ' shown.
+            ' is "B12_5". It is stored only when the register accepted the picture.
             bildName = "B" & Tischnummer.ToString & "_" & AktiveBuchungsID.ToString
-            TischArtikelListe(AktiveBuchungsID).HandschriftlichBildName = bildName
+            If Empfangsdaten.IstOk Then TischArtikelListe(AktiveBuchungsID).HandschriftlichBildName = bildName
             AktualisiereBuchungsListBox()
         End If
         ' The form is re-enabled on every path, including communication failure.

@@ -127,6 +127,8 @@ NochmalCOMVersuch:
                 End If
                 bytesReceived = New Byte(TcpConn.ReceiveBufferSize) {} '+1 wegen string length minus eins
                 iAnzahlGelesen = streamToServer.Read(bytesReceived, 0, TcpConn.ReceiveBufferSize)
+                ''Verbindung ohne Endezeichen geschlossen: wie ein abgebrochener Empfang behandeln
+                If iAnzahlGelesen = 0 Then Throw New IO.IOException()
 
                 receivedMessage = receivedMessage & System.Text.Encoding.GetEncoding(1252).GetString(bytesReceived, 0, iAnzahlGelesen)
                 ''Prüfen, ob empfangene Daten vollständig sind und ggf. Empfangen verlassen
@@ -603,9 +605,10 @@ NochmalCOMVersuch:
     Public Function GetLagerStand(ByVal ArtNr As String) As Double
         Dim Fehlertext As String = ""
         Dim Empfangsstring As String = TCPSenden("#" & ProgrammSettings.GeraeteID & "|CMD_GETLAGERSTAND|VALUE=" & ArtNr & "|#")
-        If Empfangsstring = "COMFEHLER" Then Return GlobalCommError
+        ' Without a stock figure (no connection or an error from the register) the stock counts as 0.
+        If Empfangsstring = "COMFEHLER" Then Return 0
         EmpfangeneDatenAufteilen(Empfangsstring)
-        If Empfangsdaten.Fehlermeldung <> "" Then Return Empfangsdaten.Fehlermeldung
+        If Empfangsdaten.Fehlermeldung <> "" Then Return 0
         Return Empfangsdaten.VALUE
     End Function
     Public Function Infobelegdruck(ByVal TiNu As Integer, Optional ByVal EgalObGesperrt As String = "", Optional ByVal Untertisch As Integer = -1) As String
@@ -736,7 +739,8 @@ NochmalCOMVersuch:
                             Then
                             If TischArtikelListe(CheckZeile).Modifyer = False And TischArtikelListe(CheckZeile2).Modifyer = False _
                                     And TischArtikelListe(CheckZeile2).InterneSubID = -1 And TischArtikelListe(CheckZeile).InterneSubID = -1 _
-                                    And TischArtikelListe(CheckZeile).MengeSchonGebucht <> TischArtikelListe(CheckZeile).Menge Then
+                                    And TischArtikelListe(CheckZeile).MengeSchonGebucht <> TischArtikelListe(CheckZeile).Menge _
+                                    And TischArtikelListe(CheckZeile2).MengeSchonGebucht = 0 Then
                                 TischArtikelListe(CheckZeile).Menge += TischArtikelListe(CheckZeile2).Menge
                                 LoescheZeile(CheckZeile2)
                             End If
@@ -1235,6 +1239,8 @@ NochmalCOMVersuch:
         Dim Ziel As New System.Drawing.Rectangle(0, 0, breite, hoehe)
         Dim g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(bmpCrop)
         g.DrawImage(bmpImage, Ziel, Quelle, System.Drawing.GraphicsUnit.Pixel)
+        g.Dispose()
+        bmpImage.Dispose()
         Return bmpCrop
     End Function
 End Module
