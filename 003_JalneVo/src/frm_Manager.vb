@@ -16,6 +16,8 @@ Public Class frm_Manager
         Dim timeSpan As DateTime = DateTime.FromOADate(minutes)
         Dim zeit As String
         zeit = timeSpan.ToString("HH:mm")
+        ' -1 means the remaining time is unknown, e.g. while the device is charging.
+        If myPowerStatus.BatteryLifeRemaining = -1 Then zeit = "unbekannt"
         ' BatteryLifePercent runs from 0 to 1, so 0.75 shows as 75%.
         lbl_batterieinfo.Text = "Batterie: " & (myPowerStatus.BatteryLifePercent * 100).ToString & "% (" & zeit & " verbleibend)"
 
@@ -126,7 +128,8 @@ Public Class frm_Manager
             If ProgressBar1.Value = ProgressBar1.Maximum Then ProgressBar1.Value = 1
 
             warte(0.1)
-            ZeitAktuell = ZeitEnde - ZeitStart
+            ' Masking the difference keeps it right when the masked tick count wraps in between.
+            ZeitAktuell = (ZeitEnde - ZeitStart) And Integer.MaxValue
             If ZeitAktuell > ZeitMax Then ZeitMax = ZeitAktuell
             ' A ZeitMin of 0 means no minimum yet, so the first measurement sets it.
             If ZeitAktuell < ZeitMin Or ZeitMin = 0 Then ZeitMin = ZeitAktuell

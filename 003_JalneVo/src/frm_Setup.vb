@@ -46,6 +46,14 @@ Public Class frm_Setup
 
     Private Sub btn_Test_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Test.Click
 
+        ' A port that is no whole number is refused before any setting is taken over.
+        If Not Integer.TryParse(TextBox_Portnummer.Text, Nothing) Then
+            lbl_status.Text = "Portnummer ungültig"
+            lbl_status.BackColor = Color.Red
+            lbl_status.ForeColor = Color.Yellow
+            lbl_status.Visible = True
+            Exit Sub
+        End If
         btn_beenden.Enabled = False
         ProgrammSettings.Serveradresse = TextBox_Servername.Text
         ProgrammSettings.Portnummer = TextBox_Portnummer.Text
@@ -93,7 +101,7 @@ Public Class frm_Setup
         Else
             EmpfangeneDatenAufteilen(http_Empfangen)
             If Empfangsdaten.IstOk = True Then
-                dauer = (System.Environment.TickCount And Integer.MaxValue) - startzeit
+                dauer = ((System.Environment.TickCount And Integer.MaxValue) - startzeit) And Integer.MaxValue
                 lbl_status.Text = "Verbindungsstatus: OK" & Chr(13) & Chr(10) & "Dauer: " & dauer.ToString & " ms"
                 lbl_status.BackColor = Color.YellowGreen
                 lbl_status.ForeColor = Color.Black

@@ -231,7 +231,10 @@ Public Class frm_Tischuebersicht
         PictureBox1.Visible = True
 
         Dim bmp As New Bitmap(Global_Width, Global_Height)
+        ' The plan shown before is released once the new bitmap has replaced it.
+        Dim AltesBild As Image = PictureBox1.Image
         PictureBox1.Image = bmp
+        If AltesBild IsNot Nothing Then AltesBild.Dispose()
         Dim g As Graphics = Graphics.FromImage(PictureBox1.Image)
         g.Clear(Color.White)
 
@@ -240,6 +243,7 @@ Public Class frm_Tischuebersicht
         Dim Black As Brush
         Black = New SolidBrush(Color.Black)
         Dim pe As Pen = New Pen(Color.Black)
+        Dim Schrift As New Font("Tahoma", 8, FontStyle.Regular)
         Dim i As Integer
         Dim Beschriftung As String = ""
         ' Coordinates are scaled in place, x by 1.4 and y by 1.5, only when the plan was just
@@ -285,7 +289,7 @@ Public Class frm_Tischuebersicht
                         Beschriftung = Beschriftung & Chr(13) & Chr(10) & FormatNumber(Tischliste(TischplanElemente(i).Tischnummer).Summe, 2)
                     End If
 
-                    g.DrawString(Beschriftung, New Font("Tahoma", 8, FontStyle.Regular), Black, TischplanElemente(i).links + 3, TischplanElemente(i).oben)
+                    g.DrawString(Beschriftung, Schrift, Black, TischplanElemente(i).links + 3, TischplanElemente(i).oben)
                 End If
 
                 If TischplanElemente(i).BackgroundImageBeschreibung <> "" Then
@@ -331,6 +335,8 @@ Public Class frm_Tischuebersicht
                             'mit der Custom Font bereit herauszufinden. Dazu eigent
                             'sich die Funktion MeasureString.
                             ImgSize = graphicsHandle.MeasureString(TischplanElemente(i).BackgroundImageBeschreibung, _font)
+                            graphicsHandle.Dispose()
+                            ItemImage.Dispose()
 
                             'Nun kann ein neues Bild geladen werden.
                             Dim newItemImage As New Bitmap(CType(ImgSize.Width, Integer), CType(ImgSize.Height, Integer))
@@ -344,17 +350,27 @@ Public Class frm_Tischuebersicht
                             'Das Bild ist vorbereitet. Nun kann der Text darauf
                             'gezeichnet werden.
 
-                            graphicsHandle.DrawString(TischplanElemente(i).BackgroundImageBeschreibung, _font, New SolidBrush(Color.Black), 1.0F, 1.0F)
+                            graphicsHandle.DrawString(TischplanElemente(i).BackgroundImageBeschreibung, _font, Black, 1.0F, 1.0F)
+                            graphicsHandle.Dispose()
+                            _font.Dispose()
 
-                            g.DrawImage(GetRessourceInThisSize(newItemImage, TischplanElemente(i).breite, TischplanElemente(i).hoehe), TischplanElemente(i).links, TischplanElemente(i).oben)
+                            Dim Skaliert As Image = GetRessourceInThisSize(newItemImage, TischplanElemente(i).breite, TischplanElemente(i).hoehe)
+                            g.DrawImage(Skaliert, TischplanElemente(i).links, TischplanElemente(i).oben)
+                            Skaliert.Dispose()
+                            newItemImage.Dispose()
 
                     End Select
 
                 End If
 
-
+                obj.Dispose()
             End If
         Next i
+        g.Dispose()
+        roit.Dispose()
+        Black.Dispose()
+        pe.Dispose()
+        Schrift.Dispose()
         Me.Enabled = True
         Cursor.Current = Cursors.Default
 
@@ -602,6 +618,10 @@ REPORT: Do
     End Sub
 
     Private Sub btn_Infobeleg_Click(sender As System.Object, e As System.EventArgs) Handles btn_Infobeleg.Click
+        ' The plain caption without a number means no table is chosen, as in btn_oeffnen_Click.
+        If Trim(btn_Infobeleg.Text) = "Infobeleg" Then
+            Exit Sub
+        End If
         Cursor.Current = Cursors.WaitCursor
         ' DoEvents lets the wait cursor appear before the blocking receipt print starts.
         Application.DoEvents()
@@ -620,8 +640,8 @@ REPORT: Do
 
     Public Sub TischAnsichtenAusblenden()
 
-        ' The plain captions are what btn_oeffnen_Click and btn_ok_Click check to ignore a click
-        ' when no table is chosen, even though both buttons are left enabled.
+        ' The plain captions are what btn_oeffnen_Click, btn_ok_Click and btn_Infobeleg_Click check
+        ' to ignore a click when no table is chosen, even though both buttons are left enabled.
         btn_oeffnen.Text = "öffnen"
         btn_oeffnen.Tag = ""
         btn_oeffnen.Enabled = False

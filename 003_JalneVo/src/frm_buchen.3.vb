@@ -570,6 +570,12 @@ Partial Public Class frm_buchen
                             End If
                             ' The chosen room number is passed on as KundenID.
                             KundenID = ZimmerNummerEingabe
+                        Else
+                            ' Without a hotel link no room can be chosen, so the settlement is
+                            ' refused and the form stays open, as for a customer card.
+                            MsgBox("Sie haben keine Hotelsoftware mit TorleVia FlexX verbunden!")
+                            Me.Enabled = True
+                            Exit Sub
                         End If
 
                     End If
@@ -587,6 +593,8 @@ Partial Public Class frm_buchen
                             If AnzahlOrOption < 0 Or AnzahlOrOption > 100 Then
                                 AnzahlOrOption = 0
                                 MsgBox("Prozentabzüge nur über 0% und bis 100% möglich. Tisch wird nur gespeichert, jedoch nicht abgerechnet!")
+                                Sperrfehler = SperreTisch(Tischnummer, "False")
+                                If Sperrfehler <> "" Then MsgBox(Sperrfehler)
                                 Cursor.Current = Cursors.Default
                                 Me.Enabled = True
                                 Me.Close()

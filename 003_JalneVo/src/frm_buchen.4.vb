@@ -148,7 +148,7 @@ Partial Public Class frm_buchen
                             ZeilenteilMenge = "## "
                         End If
                         Zeilenteil2 = Strings.Left(Zeilenteil1 + Zeilenteil1Temp + TischArtikelListe(index3).Bezeichnung + Space(19), 19) & " "
-                        Zeilenteil3 = Strings.Right(FormatNumber(TischArtikelListe(index3).Preis, 2), 6)
+                        Zeilenteil3 = Strings.Right(Space(6) + FormatNumber(TischArtikelListe(index3).Preis, 2), 6)
                         ListBox_Buchung.Items.Add("   " & ZeilenteilMenge & Zeilenteil2 & Zeilenteil3)
                         BuchungsID(index2) = TischArtikelListe(index3).InterneID
                         index2 += 1
@@ -211,6 +211,14 @@ Partial Public Class frm_buchen
             HauptArtikelIndex = -1
         End If
 
+        ' CInt("") would throw, also in the group check of the price level below, so an empty group
+        ' is replaced with "1" first. The replacement is written into Artikelliste itself, so the
+        ' message appears only once per article.
+        If Artikelliste(ArtikelIndex).Artikelgruppe = "" Then
+            MsgBox("Artikelgruppe für diesen Artikel nicht definiert!")
+            Artikelliste(ArtikelIndex).Artikelgruppe = "1"
+        End If
+
         ' Die folgenden Zeilen definieren den Preis und die Preisebene als Resultat
         If AktuellePreisebene > 0 Then
             'Preisberechnung
@@ -262,13 +270,6 @@ Partial Public Class frm_buchen
 
         TischArtikelListe(MaxArtikelAufTischLoaded + 1).Zusatztext = Artikelliste(ArtikelIndex).Zusatztext
         TischArtikelListe(MaxArtikelAufTischLoaded + 1).Speisenfolge = Artikelliste(ArtikelIndex).Speisenfolge
-
-        ' CInt("") would throw, so an empty group is replaced with "1". The replacement is written
-        ' into Artikelliste itself, so the message appears only once per article.
-        If Artikelliste(ArtikelIndex).Artikelgruppe = "" Then
-            MsgBox("Artikelgruppe für diesen Artikel nicht definiert!")
-            Artikelliste(ArtikelIndex).Artikelgruppe = "1"
-        End If
 
 
         TischArtikelListe(MaxArtikelAufTischLoaded + 1).Artikelgruppe = CInt(Artikelliste(ArtikelIndex).Artikelgruppe)
@@ -361,6 +362,10 @@ Partial Public Class frm_buchen
 
         TischArtikelListe(MaxArtikelAufTischLoaded + 1).Zusatztext = Artikelliste(Artikelindex).Zusatztext
         TischArtikelListe(MaxArtikelAufTischLoaded + 1).Speisenfolge = Artikelliste(Artikelindex).Speisenfolge
+        If Artikelliste(Artikelindex).Artikelgruppe = "" Then
+            MsgBox("Artikelgruppe für diesen Artikel nicht definiert!")
+            Artikelliste(Artikelindex).Artikelgruppe = "1"
+        End If
         TischArtikelListe(MaxArtikelAufTischLoaded + 1).Artikelgruppe = CInt(Artikelliste(Artikelindex).Artikelgruppe)
 
         TischArtikelListe(MaxArtikelAufTischLoaded + 1).Drucker1 = Artikelliste(Artikelindex).Bondrucker1

@@ -226,6 +226,7 @@ Partial Public Class frm_buchen
         Next i
 
         ' The trailing blank row is ignored on selection, because a blank number exits early.
+        FolgeArtikelNummernInListe(Zeile) = ""
         ListBox_Modifikationen.Items.Add("")
 
     End Sub
@@ -243,15 +244,17 @@ Partial Public Class frm_buchen
 
         ListBox_Modifikationen.Items.Clear()
         ReDim FolgeArtikelNummernInListe(1000)
+        ReDim FolgeArtikelBezeichnungenInListe(1000)
         For i = 0 To FolgeArray.Length - 1
             FolgeBez = Trim(FolgeArray(i))
 
             For ii = 1 To MaxArtikelAnzahlLoaded
                 If FolgeBez = Artikelliste(ii).Artikelnummer Then
 
+                    ' The arrays follow the list rows, which skip numbers not in the catalog.
                     ListBox_Modifikationen.Items.Add(Artikelliste(ii).Artikelbezeichnung)
-                    FolgeArtikelNummernInListe(i) = Artikelliste(ii).Artikelnummer
-                    FolgeArtikelBezeichnungenInListe(i) = Artikelliste(ii).Artikelbezeichnung
+                    FolgeArtikelNummernInListe(ListBox_Modifikationen.Items.Count - 1) = Artikelliste(ii).Artikelnummer
+                    FolgeArtikelBezeichnungenInListe(ListBox_Modifikationen.Items.Count - 1) = Artikelliste(ii).Artikelbezeichnung
                 End If
             Next
 
@@ -453,7 +456,7 @@ Partial Public Class frm_buchen
                         Anzahl = Microsoft.VisualBasic.Right(" " & TischArtikelListe(ii).Menge.ToString, 2) & " "
                         If TischArtikelListe(ii).Menge > 99 Then Anzahl = "## "
                         Artikel = Microsoft.VisualBasic.Left(TischKennung & GesamtStr & TischArtikelListe(ii).Bezeichnung & Microsoft.VisualBasic.Space(19), 19) & " "
-                        Preis = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.FormatNumber(TischArtikelListe(ii).Preis, 2), 6)
+                        Preis = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Space(6) & Microsoft.VisualBasic.FormatNumber(TischArtikelListe(ii).Preis, 2), 6)
                         ListBox_Splitt.Items.Add("   " & Anzahl & Artikel & Preis)
                         BuchungsID(Zeile) = TischArtikelListe(ii).InterneID
                         Zeile += 1

@@ -237,9 +237,10 @@ Partial Public Class frm_buchen
         ' The mode is read back from the heading text. btn_Menge_Click writes "Menge ändern für …"
         ' and ZeigePreisAenderung writes "Preis für …", so changing either heading changes which
         ' field gets written. In quantity mode the panel closes even on non-numeric input, leaving
-        ' Menge as it was. In price mode the panel stays open until a number is entered.
+        ' Menge as it was; as with btn_minusmenge, only cancel or manager rights may go below the
+        ' amount already booked. In price mode the panel stays open until a number is entered.
         If Strings.Left(lbl_preiseingeben.Text, 5) = "Menge" Then
-            If IsNumeric(TextBox_preis.Text) Then
+            If IsNumeric(TextBox_preis.Text) AndAlso (PDABediener.StornoRecht Or PDABediener.ManagerRecht Or CDbl(TextBox_preis.Text) >= TischArtikelListe(AktiveBuchungsID).MengeSchonGebucht) Then
                 TischArtikelListe(AktiveBuchungsID).Menge = TextBox_preis.Text
             End If
             AktualisiereBuchungsListBox()
@@ -345,6 +346,7 @@ Partial Public Class frm_buchen
             buff(CInt(count)) = CType(fs.ReadByte(), Byte)
             count = count + 1
         End While
+        fs.Close()
 
         ' The array has fileLen + 1 elements because VB array bounds name the last index. Encoding
         ' GetUpperBound(0) bytes from index 0 covers exactly the file. For example, a 3-byte file
@@ -405,8 +407,9 @@ Partial Public Class frm_buchen
         If e.KeyCode = Keys.Enter Then
             For q As Integer = 1 To MaxArtikelAnzahlLoaded
                 ' A scan matches when the article's EAN contains the scanned text or the text
-                ' equals the article number exactly. The first match in Artikelliste order wins.
-                If Not InStr(Artikelliste(q).EAN, textbox_Barcode.Text) = 0 Or textbox_Barcode.Text = Artikelliste(q).Artikelnummer Then
+                ' equals the article number exactly. The first match in Artikelliste order wins. An
+                ' empty box matches nothing, as InStr finds an empty text in every EAN.
+                If textbox_Barcode.Text <> "" And (Not InStr(Artikelliste(q).EAN, textbox_Barcode.Text) = 0 Or textbox_Barcode.Text = Artikelliste(q).Artikelnummer) Then
                     Artikelgefunden = q
                     textbox_Barcode.Text = "" ' Damit nicht weiter gezählt wird, wenn man mehrfach Enter drückt
                     Exit For
@@ -484,9 +487,9 @@ Partial Public Class frm_buchen
         Panel_Sitzplatz.Visible = False
         ListBox_Artikel.Visible = False
         Dim beleguntschnthanden As Boolean = False
-        ' Only the first ten table slots are checked for a non-zero quantity. The split view opens
-        ' only if one is found.
-        For q As Integer = 1 To 10
+        ' Every table slot is checked for a non-zero quantity. The split view opens only if one is
+        ' found.
+        For q As Integer = 1 To 1000
             If Not TischArtikelListe(q).Menge = 0 Then
                 beleguntschnthanden = True
                 Exit For
@@ -546,9 +549,13 @@ Partial Public Class frm_buchen
             ' Image Objekt holen
             Using g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(PictureBox_Handschriftlich.Image)
                 ' ein "Kleks" malen
-                g.FillEllipse(New SolidBrush(cl), lastPoint.X - w \ 2, lastPoint.Y - w \ 2, w, w)
+                Using b As New SolidBrush(cl)
+                    g.FillEllipse(b, lastPoint.X - w \ 2, lastPoint.Y - w \ 2, w, w)
+                End Using
                 ' neue Linie malen
-                g.DrawLine(New System.Drawing.Pen(cl, w), lastPoint, e.Location)
+                Using p As New System.Drawing.Pen(cl, w)
+                    g.DrawLine(p, lastPoint, e.Location)
+                End Using
                 ' neuen Punktspeichern
                 lastPoint = e.Location
             End Using

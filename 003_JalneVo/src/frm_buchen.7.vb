@@ -32,8 +32,8 @@ Partial Public Class frm_buchen
         Dim Datenstring As String = "#" + ProgrammSettings.GeraeteID + "|CMD_PICTURE|TABLE=" + Tischnummer.ToString() + "|VALUE=" + AktiveBuchungsID.ToString() + "|DATA=" + base64str + "|#"
 
         Antwort = TCPSenden(Datenstring)
-        ' "COMFEHLER" means the transport itself failed. In that case the booking gets no picture
-        ' name.
+        ' "COMFEHLER" means the transport itself failed. In that case, or when the server reports
+        ' an error, the booking gets no picture name.
         If Antwort = "COMFEHLER" Then
             MsgBox(GlobalCommError)
         Else
@@ -41,13 +41,13 @@ Partial Public Class frm_buchen
 
             If Not Empfangsdaten.IstOk Then
                 MsgBox(Empfangsdaten.Fehlermeldung)
+            Else
+                ' The name follows the pattern B{table}_{booking id}, so table 12, booking 5 gives
+                ' "B12_5".
+                Dim HandschriftlichBildName As String = "B" + Tischnummer.ToString() + "_" + AktiveBuchungsID.ToString()
+                TischArtikelListe(AktiveBuchungsID).HandschriftlichBildName = HandschriftlichBildName
+                AktualisiereBuchungsListBox()
             End If
-
-            ' The name follows the pattern B{table}_{booking id}, so table 12, booking 5 gives
-            ' "B12_5".
-            Dim HandschriftlichBildName As String = "B" + Tischnummer.ToString() + "_" + AktiveBuchungsID.ToString()
-            TischArtikelListe(AktiveBuchungsID).HandschriftlichBildName = HandschriftlichBildName
-            AktualisiereBuchungsListBox()
 
         End If
 

@@ -88,6 +88,8 @@ Module mdl_AllgemeineFunktionen
                     data = New [Byte](client.ReceiveBufferSize) {}
 
                     bytes = stream.Read(data, 0, client.ReceiveBufferSize)
+                    ' The register closed the connection before the end marker: an I/O error (57).
+                    If bytes = 0 Then client.Close() : Throw New System.IO.IOException()
                     responseData = responseData & System.Text.Encoding.GetEncoding(1252).GetString(data, 0, bytes)
 
                     'traps ermitteln
@@ -580,13 +582,14 @@ Module mdl_AllgemeineFunktionen
         Dim Ergebnis As String = ""
 
         Ergebnis = TCPSenden("#" & ProgrammSettings.GeraeteID & "|CMD_GETLAGERSTAND|VALUE=" & ArtNr & "|#")
+        ' An error is shown, and the stock then counts as 0.
         If Ergebnis = "COMFEHLER" Then
-            GetLagerStand = GlobalCommError
+            MsgBox(GlobalCommError)
         Else
             EmpfangeneDatenAufteilen(Ergebnis)
 
             If Empfangsdaten.Fehlermeldung <> "" Then
-                GetLagerStand = Empfangsdaten.Fehlermeldung
+                MsgBox(Empfangsdaten.Fehlermeldung)
             Else
                 GetLagerStand = Empfangsdaten.VALUE
             End If
@@ -726,7 +729,7 @@ Module mdl_AllgemeineFunktionen
                 If TischArtikelListe(ArtikelPos).Artikelnummer <> "" Then
                     For j = ArtikelPos + 1 To MaxArtikelEintraege
                         If TischArtikelListe(ArtikelPos).Artikelnummer = TischArtikelListe(j).Artikelnummer And TischArtikelListe(ArtikelPos).Untertisch = TischArtikelListe(j).Untertisch And TischArtikelListe(ArtikelPos).Preis = TischArtikelListe(j).Preis And TischArtikelListe(ArtikelPos).Bezeichnung = TischArtikelListe(j).Bezeichnung And TischArtikelListe(ArtikelPos).Steuer = TischArtikelListe(j).Steuer And TischArtikelListe(ArtikelPos).Zusatztext = TischArtikelListe(j).Zusatztext And TischArtikelListe(ArtikelPos).Speisenfolge = TischArtikelListe(j).Speisenfolge Then
-                            If TischArtikelListe(ArtikelPos).Modifyer = False And TischArtikelListe(j).Modifyer = False And TischArtikelListe(j).InterneSubID = -1 And TischArtikelListe(ArtikelPos).InterneSubID = -1 And TischArtikelListe(ArtikelPos).MengeSchonGebucht <> TischArtikelListe(ArtikelPos).Menge Then
+                            If TischArtikelListe(ArtikelPos).Modifyer = False And TischArtikelListe(j).Modifyer = False And TischArtikelListe(j).InterneSubID = -1 And TischArtikelListe(ArtikelPos).InterneSubID = -1 And TischArtikelListe(ArtikelPos).MengeSchonGebucht <> TischArtikelListe(ArtikelPos).Menge And TischArtikelListe(j).MengeSchonGebucht = 0 Then
                                 TischArtikelListe(ArtikelPos).Menge = TischArtikelListe(ArtikelPos).Menge + TischArtikelListe(j).Menge
                                 LoescheZeile(j)
                             End If
@@ -1267,6 +1270,8 @@ Module mdl_AllgemeineFunktionen
 
         Dim Graph As Graphics = Graphics.FromImage(CutImg)
         Graph.DrawImage(NewImg, Dest, Source, GraphicsUnit.Pixel)
+        Graph.Dispose()
+        NewImg.Dispose()
 
         Return CutImg
     End Function
