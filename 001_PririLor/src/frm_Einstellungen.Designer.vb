@@ -150,7 +150,7 @@ Partial Class frm_Einstellungen
         'ComboBox_Datenbits
         '
         Me.ComboBox_Datenbits.FormattingEnabled = True
-        Me.ComboBox_Datenbits.Items.AddRange(New Object() {"4", "8"})
+        Me.ComboBox_Datenbits.Items.AddRange(New Object() {"7", "8"})
         Me.ComboBox_Datenbits.Location = New System.Drawing.Point(99, 109)
         Me.ComboBox_Datenbits.Name = "ComboBox_Datenbits"
         Me.ComboBox_Datenbits.Size = New System.Drawing.Size(121, 21)

@@ -83,7 +83,7 @@ Public Class frm_Einstellungen
         If System.IO.File.Exists(My.Settings.flexX_Datenverzeichnis) = False Then
             frm_Hauptform.FolderBrowserDialog1.ShowNewFolderButton = True
             frm_Hauptform.FolderBrowserDialog1.RootFolder = Environment.SpecialFolder.Desktop
-            frm_Hauptform.FolderBrowserDialog1.ShowDialog()
+            If frm_Hauptform.FolderBrowserDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
             My.Settings.flexX_Datenverzeichnis = frm_Hauptform.FolderBrowserDialog1.SelectedPath
 
             lbl_datenpfad.Text = "Datenpfad:       " & My.Settings.flexX_Datenverzeichnis

@@ -65,9 +65,10 @@ Public Class frm_Hauptform
             'Datenverzeichnis vom User definieren lassen
             FolderBrowserDialog1.ShowNewFolderButton = True
             FolderBrowserDialog1.RootFolder = Environment.SpecialFolder.Desktop
-            FolderBrowserDialog1.ShowDialog()
-            My.Settings.flexX_Datenverzeichnis = FolderBrowserDialog1.SelectedPath
-            My.Settings.Save()
+            If FolderBrowserDialog1.ShowDialog() = DialogResult.OK Then
+                My.Settings.flexX_Datenverzeichnis = FolderBrowserDialog1.SelectedPath
+                My.Settings.Save()
+            End If
         End If
 
         'Artikeldatenbank laden, prüfen ob Artikel Schankanlagennummer hat
@@ -185,9 +186,8 @@ Public Class frm_Hauptform
         End If
 
         With fsw
-            ' This watches a fixed folder, not flexX_Datenverzeichnis. When both are the same,
-            ' this tool's own inserts and updates also raise Changed.
-            .Path = "c:\bonitflexx"
+            ' The data folder's database; this tool's own inserts and updates also raise Changed.
+            .Path = My.Settings.flexX_Datenverzeichnis
             .Filter = "schankanlage.mdb"
             .NotifyFilter = IO.NotifyFilters.FileName Or _
                             IO.NotifyFilters.LastWrite Or _
@@ -209,11 +209,10 @@ Public Class frm_Hauptform
     Public Sub warte(Sekunden As Double)
         Dim Endzeit As Double
         Dim SekundenOAdate As Double
-        ' OADate counts days, so dividing by 100000 rather than 86400 makes the wait about 0.864
-        ' of the given seconds. warte(1.0) waits roughly 0.86 s and warte(0.2) about 0.17 s.
+        ' OADate counts days, and a day has 86400 seconds.
         ' DoEvents keeps the form responsive, so clicks, watcher flags and other events can run
         ' during every wait.
-        SekundenOAdate = Sekunden / 100000
+        SekundenOAdate = Sekunden / 86400
         Endzeit = Date.Now.ToOADate
 
         Do While Date.Now.ToOADate < Endzeit + SekundenOAdate
@@ -273,6 +272,7 @@ Public Class frm_Hauptform
             If KreditArtikelZahl <> 0 Then
                 'Kredit Pakete liegen vor, alle verschicken
                 For P = 1 To KreditArtikelZahl
+                    Artikelbezeichnung = ""
                     'Artikelbezeichnung suchen nach PLU
                     For i = 1 To mdl_Datenbank.MaxArtikelAnzahlLoaded
                         If mdl_Datenbank.Artikelliste(i).Artikelnummer = SchankanlagenArtikel(P).PLU Then
@@ -313,9 +313,9 @@ Public Class frm_Hauptform
                     Call wmf_send(Sendstring)
                     StatusCount = 0
                     Status = wmf_receive()
-                    ' Polls up to 5 more times, about 0.86 s apart, for R, f, F or t. Anything
-                    ' else, including an empty read, counts as no answer. Five misses take roughly
-                    ' 4.3 s plus the final 1.7 s pause.
+                    ' Polls up to 5 more times, 1 s apart, for R, f, F or t. Anything else,
+                    ' including an empty read, counts as no answer. Five misses take 5 s plus the
+                    ' final 2 s pause.
                     While StatusCount < 5 And Status <> "R" And Status <> "f" And Status <> "F" And Status <> "t"
                         StatusCount += 1
                         If StatusCount > 2 Then
@@ -327,7 +327,7 @@ Public Class frm_Hauptform
 
                     ' With no recognised answer the row stays unprocessed and is sent again in the
                     ' next credit round.
-                    If StatusCount = 5 Then
+                    If Status <> "R" And Status <> "f" And Status <> "F" And Status <> "t" Then
                         lbl_Aktion.Text = "keine Rückmeldung von der Schankanlage ..."
                         Call warte(2.0)
                     Else
@@ -456,21 +456,24 @@ Public Class frm_Hauptform
                         'Datensatz buchen
                         Dim myConnect As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Path.Combine(My.Settings.flexX_Datenverzeichnis, "Schankanlage.mdb") & "; Jet OLEDB:Database Password=DB_PASSWORD_PLACEHOLDER;")
                         myConnect.Open()
-                        ' Received rows are stored with kredit = False, so the credit query never
-                        ' sends them back.
-                        Dim sqlString As String = "INSERT INTO Schankanlage (Datum,PLU,SchankanlagenPLU,Menge,Tisch,BedienerName,BedienerNummer,verarbeitet,kredit,ReserveBool) values (?,?,?,?,?,?,?,False,False,False);"
-                        Dim myCommand As New OleDbCommand(sqlString, myConnect)
-                        myCommand.Parameters.AddWithValue("@Datum", Now.ToString())
-                        myCommand.Parameters.AddWithValue("@PLU", Artikelbezeichnung)
-                        myCommand.Parameters.AddWithValue("@SchankanlagenPLU", Empfang_Artikelnummer)
-                        myCommand.Parameters.AddWithValue("@Menge", Empfang_Menge)
-                        myCommand.Parameters.AddWithValue("@Tisch", Empfang_Tischnummer)
-                        ' The two-digit operator number from the record is used directly as the
-                        ' index into the operator array.
-                        myCommand.Parameters.AddWithValue("@BedienerName", mdl_Datenbank.Bediener(Empfang_Bediener).Name)
-                        myCommand.Parameters.AddWithValue("@BedienerNummer", Empfang_Bediener.ToString)
-                        myCommand.ExecuteNonQuery()
-                        myConnect.Close()
+                        Try
+                            ' Received rows are stored with kredit = False, so the credit query never
+                            ' sends them back.
+                            Dim sqlString As String = "INSERT INTO Schankanlage (Datum,PLU,SchankanlagenPLU,Menge,Tisch,BedienerName,BedienerNummer,verarbeitet,kredit,ReserveBool) values (?,?,?,?,?,?,?,False,False,False);"
+                            Dim myCommand As New OleDbCommand(sqlString, myConnect)
+                            myCommand.Parameters.AddWithValue("@Datum", Now.ToString())
+                            myCommand.Parameters.AddWithValue("@PLU", Artikelbezeichnung)
+                            myCommand.Parameters.AddWithValue("@SchankanlagenPLU", Empfang_Artikelnummer)
+                            myCommand.Parameters.AddWithValue("@Menge", Empfang_Menge)
+                            myCommand.Parameters.AddWithValue("@Tisch", Empfang_Tischnummer)
+                            ' The two-digit operator number from the record is used directly as the
+                            ' index into the operator array.
+                            myCommand.Parameters.AddWithValue("@BedienerName", mdl_Datenbank.Bediener(Empfang_Bediener).Name)
+                            myCommand.Parameters.AddWithValue("@BedienerNummer", Empfang_Bediener.ToString)
+                            myCommand.ExecuteNonQuery()
+                        Finally
+                            myConnect.Close()
+                        End Try
                         panel_blinklicht.BackColor = Color.Lime
                     End If
 
@@ -594,7 +597,7 @@ Public Class frm_Hauptform
 
         Dim connectiontoDBFile As OleDbConnection
         Dim myCommand As OleDbCommand
-        Dim readerobject As OleDbDataReader
+        Dim readerobject As OleDbDataReader = Nothing
         Dim A As Integer
 
         ' Without Preserve, this discards the previous batch. Index 0 stays unused and rows fill 1
@@ -609,20 +612,23 @@ Public Class frm_Hauptform
         myCommand.CommandText = "SELECT * FROM Schankanlage WHERE verarbeitet = FALSE and kredit = TRUE"
 
         connectiontoDBFile.Open()
-        readerobject = myCommand.ExecuteReader()
-        Do While readerobject.Read() = True
-            'wenn DB Values ungleich DBNulls, Feldnamen können und Spaltenreihenfolge geändert werden
-            A = A + 1
-            ' CType on a DBNull throws, so a null in any of these columns aborts the whole read.
-            SchankanlagenArtikel(A).id = CType(readerobject("id"), Integer)
-            SchankanlagenArtikel(A).PLU = CType(readerobject("PLU"), String)
-            SchankanlagenArtikel(A).SchankanlagenPLU = CType(readerobject("SchankanlagenPLU"), Integer)
-            SchankanlagenArtikel(A).Menge = CType(readerobject("Menge"), Double)
-            SchankanlagenArtikel(A).Tisch = CType(readerobject("Tisch"), Integer)
-            SchankanlagenArtikel(A).BedienerNummer = CType(readerobject("BedienerNummer"), Integer)
-        Loop
-        readerobject.Close()
-        connectiontoDBFile.Close()
+        Try
+            readerobject = myCommand.ExecuteReader()
+            Do While readerobject.Read() = True
+                'wenn DB Values ungleich DBNulls, Feldnamen können und Spaltenreihenfolge geändert werden
+                A = A + 1
+                ' CType on a DBNull throws, so a null in any of these columns aborts the whole read.
+                SchankanlagenArtikel(A).id = CType(readerobject("id"), Integer)
+                SchankanlagenArtikel(A).PLU = CType(readerobject("PLU"), String)
+                SchankanlagenArtikel(A).SchankanlagenPLU = CType(readerobject("SchankanlagenPLU"), Integer)
+                SchankanlagenArtikel(A).Menge = CType(readerobject("Menge"), Double)
+                SchankanlagenArtikel(A).Tisch = CType(readerobject("Tisch"), Integer)
+                SchankanlagenArtikel(A).BedienerNummer = CType(readerobject("BedienerNummer"), Integer)
+            Loop
+        Finally
+            If Not readerobject Is Nothing Then readerobject.Close()
+            connectiontoDBFile.Close()
+        End Try
 
         Return A
     End Function

@@ -215,15 +215,14 @@ Module mdl_Datenbank
             While reader.Read()
                 Artikelliste(index).Artikelnummer = reader("Artikelnummer")
                 Artikelliste(index).Artikelbezeichnung = reader("Artikelbezeichnung")
-                ' In this branch every text column up to AllergeneInfo is assigned without & "",
-                ' so these columns must be non-Null here.
-                Artikelliste(index).Artikelgruppe = reader("Artikelgruppe")
-                Artikelliste(index).Speisenfolge = reader("Speisenfolge")
-                Artikelliste(index).Zusatztext = reader("Zusatztext")
-                Artikelliste(index).EAN = reader("EAN")
-                Artikelliste(index).FarbeGroesseInfo = reader("FarbeGroesseInfo")
-                Artikelliste(index).Bondrucker1 = reader("Bondrucker1")
-                Artikelliste(index).Bondrucker2 = reader("Bondrucker2")
+                ' As in the full load, the other text columns tolerate Null through & "".
+                Artikelliste(index).Artikelgruppe = reader("Artikelgruppe") & ""
+                Artikelliste(index).Speisenfolge = reader("Speisenfolge") & ""
+                Artikelliste(index).Zusatztext = reader("Zusatztext") & ""
+                Artikelliste(index).EAN = reader("EAN") & ""
+                Artikelliste(index).FarbeGroesseInfo = reader("FarbeGroesseInfo") & ""
+                Artikelliste(index).Bondrucker1 = reader("Bondrucker1") & ""
+                Artikelliste(index).Bondrucker2 = reader("Bondrucker2") & ""
                 Artikelliste(index).Preis1 = CDbl(reader("Preis1"))
                 Artikelliste(index).Preis2 = CDbl(reader("Preis2"))
                 Artikelliste(index).Preis3 = CDbl(reader("Preis3"))
@@ -238,18 +237,18 @@ Module mdl_Datenbank
                 Artikelliste(index).Steuer6 = CDbl(reader("Steuer6"))
                 Artikelliste(index).EK = CDbl(reader("EK"))
                 Artikelliste(index).VariablerVerkaufspreis = CBool(reader("VariablerVerkaufspreis"))
-                Artikelliste(index).Lieferant = reader("Lieferant")
+                Artikelliste(index).Lieferant = reader("Lieferant") & ""
                 Artikelliste(index).Lager1 = CDbl(reader("Lager1"))
                 Artikelliste(index).Lager2 = CDbl(reader("Lager2"))
                 Artikelliste(index).Lager3 = CDbl(reader("Lager3"))
                 Artikelliste(index).Mindestlagerstand = CDbl(reader("Mindestlagerstand"))
-                Artikelliste(index).LagerstandInfo = reader("LagerstandInfo")
+                Artikelliste(index).LagerstandInfo = reader("LagerstandInfo") & ""
                 Artikelliste(index).LagerstandAufTaste = CBool(reader("LagerstandAufTaste"))
-                Artikelliste(index).Gebinde = reader("Gebinde")
+                Artikelliste(index).Gebinde = reader("Gebinde") & ""
                 Artikelliste(index).Gutschein = CBool(reader("Gutschein"))
                 Artikelliste(index).Modifikator = CBool(reader("Modifikator"))
-                Artikelliste(index).Schankanlagennummer = reader("Schankanlagennummer")
-                Artikelliste(index).AllergeneInfo = reader("AllergeneInfo")
+                Artikelliste(index).Schankanlagennummer = reader("Schankanlagennummer") & ""
+                Artikelliste(index).AllergeneInfo = reader("AllergeneInfo") & ""
 
                 Artikelliste(index).Folgeartikel = reader("Folgeartikel") & ""
                 Artikelliste(index).FolgeartikelOpt = reader("FolgeartikelOpt") & ""
@@ -265,9 +264,8 @@ Module mdl_Datenbank
 
     End Sub
     ''' <summary>
-    ''' Fills Bediener in place from the bediener table. The array is never cleared first, so a slot
-    ''' whose row has been deleted keeps its earlier contents. If User.mdb is missing, nothing
-    ''' changes.
+    ''' Fills Bediener from the bediener table. The array is cleared first, so a slot whose row has
+    ''' been deleted is left empty. If User.mdb is missing, nothing changes.
     ''' </summary>
     Public Sub LadeBedienerDatenbank()
         Dim UserDBfi As New System.IO.FileInfo(System.IO.Path.Combine(My.Settings.flexX_Datenverzeichnis, "User.mdb"))
@@ -283,6 +281,7 @@ Module mdl_Datenbank
         UserOleDbCommand.CommandText = "select * from bediener"
         UserOleDbConnection.Open()
         Dim UserReader As OleDbDataReader = UserOleDbCommand.ExecuteReader()
+        ReDim Bediener(MaxBedienerAnzahlEver)
         Dim BenutzerID As Integer
         While UserReader.Read()
             ' The ID column is used directly as the array slot, so IDs must lie between 0 and
@@ -376,7 +375,7 @@ Module mdl_Datenbank
             ' This is read after both override blocks, so neither manager nor blocked status
             ' affects it.
             Bediener(BenutzerID).ArbeitsZeitAngemeldet = UserReader("ArbeitsZeitAngemeldet")
-            ' A Null date becomes "" here, and the slot then keeps its previous LetzteAenderung.
+            ' A Null date becomes "" here, and LetzteAenderung then stays at its default.
             ' Otherwise the text is converted back to Date under the current culture.
             If UserReader("LetzteAenderung") & "" <> "" Then
                 Bediener(BenutzerID).LetzteAenderung = UserReader("LetzteAenderung") & ""

@@ -33,6 +33,26 @@ Public Class EinstellungenTests
         Assert.Equal("COM7|9600|1|4|2|KKAAAATTT:HHMMDDMM|False|True|True|2500", String.Join("|", E.comport, E.combaud, E.comparitaet, E.comdatenbits, E.comstopbits, E.datenformat, E.kreditkellnerbezogen, E.syncsofortstarten, E.minimiert, E.timerintervall))
     End Sub
 
+    ' The folder dialog is cancelled as soon as it shows.
+    <Fact>
+    Sub Abbrechen_der_Ordnerauswahl_behaelt_den_Datenpfad()
+        Dim Uhr As New Timer With {.Interval = 200}
+        AddHandler Uhr.Tick, Sub()
+                                 For Each Fenster As Form In Application.OpenForms
+                                     If Fenster.Modal Then
+                                         Uhr.Stop()
+                                         Fenster.DialogResult = DialogResult.Cancel
+                                         Exit For
+                                     End If
+                                 Next
+                             End Sub
+        Uhr.Start()
+        Dialog.btn_Datenpfad.PerformClick()
+        Uhr.Dispose()
+        Assert.Equal(Daten, Einstellungen.flexX_Datenverzeichnis)
+        Assert.Contains(Daten, Dialog.lbl_datenpfad.Text)
+    End Sub
+
     <Fact>
     Sub Eine_nicht_numerische_Baudrate_wird_2400()
         Dialog.ComboBox_baud.Text = "schnell"

@@ -164,6 +164,24 @@ Public Class HauptformTests
         Assert.Contains("(FEHLER " & Antwort & ")", Liste())
     End Sub
 
+    ' The dispenser's R comes in on the fifth and last poll.
+    <Fact>
+    Sub Ein_R_beim_letzten_Nachfragen_markiert_den_Kredit()
+        Kredit(2)
+        Dim Uhr As New Timer With {.Interval = 50}
+        AddHandler Uhr.Tick, Sub()
+                                 If Form.lbl_Aktion.Text = "Warte Antwort ab: 5" Then
+                                     Uhr.Stop()
+                                     Leitung.Anlage.Write("R")
+                                 End If
+                             End Sub
+        Uhr.Start()
+        Form.SendKreditBit = True
+        Takt(Form)
+        Uhr.Dispose()
+        Assert.Equal({"True"}, Verarbeitet())
+    End Sub
+
     <Fact>
     Sub Ohne_Antwort_bleibt_der_Kredit_offen()
         Kredit(2)
@@ -182,13 +200,16 @@ Public Class HauptformTests
         Assert.Equal({"True"}, Verarbeitet())
     End Sub
 
-    ' The watcher watches the fixed folder c:\bonitflexx (in the working directory here) for
-    ' schankanlage.mdb; a change there starts a credit round.
+    ' The watcher watches schankanlage.mdb in the data folder; a credit row written there starts a
+    ' credit round. The folder is laid out as stubs/OleDb/datenordner.sh lays it (Linux tells the
+    ' names apart): the file schankanlage.mdb, and Schankanlage.mdb a link to it.
     <Fact>
-    Sub Eine_Aenderung_im_beobachteten_Ordner_startet_eine_Kreditrunde()
+    Sub Ein_Kredit_im_Datenordner_startet_eine_Kreditrunde()
+        File.Move(Schankanlage, Path.Combine(Daten, "schankanlage.mdb"))
+        Process.Start(New ProcessStartInfo("ln", "-s schankanlage.mdb " & Schankanlage) With {.UseShellExecute = False}).WaitForExit()
         Form.StartKredit()
         Form.SendKreditBit = False
-        Ausfuehren("c:\bonitflexx/schankanlage.mdb", "INSERT INTO t VALUES (1)")
+        Kredit(2)
         Dim Bis As Date = Now.AddSeconds(5)
         While Not Form.SendKreditBit And Now < Bis
             Threading.Thread.Sleep(50)

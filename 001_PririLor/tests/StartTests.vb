@@ -48,4 +48,23 @@ Public Class StartTests
         Assert.False(Gesperrt.IstNurManager)
         Assert.True(Gesperrt.ArbeitsZeitAngemeldet)
     End Sub
+
+    <Fact>
+    Sub Ein_geloeschter_Bediener_behaelt_nach_dem_Neuladen_weder_Codes_noch_Rechte()
+        Hauptform()
+        Ausfuehren(Path.Combine(Daten, "User.mdb"), "DELETE FROM bediener WHERE ID = 1")
+        mdl_Datenbank.LadeBedienerDatenbank()
+        Assert.Equal("", mdl_Datenbank.Bediener(1).AnmeldeCode1 & "")
+        Assert.False(mdl_Datenbank.Bediener(1).ManagerRecht)
+    End Sub
+
+    ' A single article is reloaded like the full list, text columns that are Null (here EAN) included.
+    <Fact>
+    Sub Ein_einzelner_Artikel_wird_mit_leeren_Textspalten_neu_geladen()
+        Hauptform()
+        Ausfuehren(Path.Combine(Daten, "Artikel.mdb"), "UPDATE artikel SET Artikelbezeichnung = 'Cola 0,33l' WHERE Artikelnummer = '101'")
+        mdl_Datenbank.LadeArtikelDatenbank(1, "101")
+        Assert.Equal("Cola 0,33l", mdl_Datenbank.Artikelliste(1).Artikelbezeichnung)
+        Assert.Equal("", mdl_Datenbank.Artikelliste(1).EAN)
+    End Sub
 End Class

@@ -66,8 +66,7 @@ End Module
 
 ' The serial link as stubs/serial lays it: socat joins two pseudo-terminals, COM2 (001's port, named
 ' like that in the settings, relative to the working directory) and COM1 (the dispenser's end, played
-' by the tests). The working directory also holds the folder c:\bonitflexx that 001's watcher watches.
-' Mono opens a pseudo-terminal as a port only with stubs/serial/ptyshim.so preloaded.
+' by the tests). Mono opens a pseudo-terminal as a port only with stubs/serial/ptyshim.so preloaded.
 Public Class Leitung
     Implements IDisposable
     ReadOnly Socat As Process
@@ -80,11 +79,6 @@ Public Class Leitung
         End If
         Directory.CreateDirectory(Ordner)
         Environment.CurrentDirectory = Ordner
-        Directory.CreateDirectory("c:\bonitflexx")
-        ' Created outside Mono's file calls, which MONO_IOMAP would lead past a folder name with a backslash
-        ' (Mono splits the arguments as a shell does, so the backslash is doubled).
-        Process.Start(New ProcessStartInfo("touch", "c:\\bonitflexx/schankanlage.mdb") With {.UseShellExecute = False}).WaitForExit()
-        Ausfuehren("c:\bonitflexx/schankanlage.mdb", "CREATE TABLE t (a)")
         Socat = Process.Start(New ProcessStartInfo("socat", "pty,raw,echo=0,link=COM1 pty,raw,echo=0,link=COM2") With {.UseShellExecute = False})
         Dim Bis As Date = Now.AddSeconds(5)
         While Not (File.Exists("COM1") And File.Exists("COM2")) And Now < Bis
