@@ -320,7 +320,7 @@ Public Class BuchenTests
 
     <Fact>
     Public Sub Artikelliste_Suche_Allergene_und_Barcode()
-        Dim knopf As String = "", ohneA As New List(Of String), meldung As String = ""
+        Dim knopf As String = "", ohneA As New List(Of String), ohneG As New List(Of String), meldung As String = ""
         AmTisch(30, Sub(b)
                         b.btn_Artikelliste.PerformClick()
                         Assert.True(b.ListBox_Artikel.Visible)
@@ -336,6 +336,9 @@ Public Class BuchenTests
                         Assert.True(b.Panel_Allergiker.Visible)
                         b.ComboBox_Allergiker1.SelectedItem = "A"
                         ohneA.AddRange(b.ListBox_Allergiker.Items.Cast(Of String))
+                        b.ComboBox_Allergiker2.Text = ""
+                        b.ComboBox_Allergiker1.SelectedItem = "G"
+                        ohneG.AddRange(b.ListBox_Allergiker.Items.Cast(Of String))
                         b.btn_allergikerAbbrechen.PerformClick()
                         Taste(b, "Barcodescanner")
                         Dim scanne = Sub(code As String)
@@ -343,6 +346,8 @@ Public Class BuchenTests
                                          GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
                                              Invoke(b.textbox_Barcode, {New KeyEventArgs(Keys.Enter)})
                                      End Sub
+                        scanne("")
+                        scanne("900123400001")
                         scanne("4711")
                         meldung = b.Label8.Text
                         scanne("5449000000996")
@@ -352,6 +357,7 @@ Public Class BuchenTests
         Assert.Equal("A203 buchen", knopf)
         Assert.Contains("Salat", ohneA)
         Assert.DoesNotContain("Bier 0,5", ohneA)
+        Assert.Contains("Bier 0,5", ohneG)
         Assert.Equal("nicht gefunden - nochmal scannen", meldung)
         Assert.Equal({"Salat", "Cola 0,33"}, Kassenzeilen(30).Select(Function(r) r.Bezeichnung).ToArray())
     End Sub
@@ -409,6 +415,82 @@ Public Class BuchenTests
                     End Sub)
         zahle(34, "Rabatt")
         Assert.Matches("Tisch 34, Platz 0 .*\n.*\n  Summe .*\n  Rabatt 10 %: .*\n  Bezahlt .* mit Zahlart 005 Rabatt", Kasse.Ausgabe())
+    End Sub
+
+    <Fact>
+    Public Sub Abgebrochene_Zahlung_speichert_den_Tisch()
+        Forms.frm_ZimmerAuswahl = Nothing : Forms.frm_Nummerneingabe = Nothing
+        Dim z = Forms.frm_ZimmerAuswahl, n = Forms.frm_Nummerneingabe
+        Dim zahle = Sub(zahlart As String, dialog As Form, eingabe As Action)
+                        ImDialog(dialog, eingabe)
+                        AmTisch(3, Sub(b)
+                                       Taste(b, "Bier 0,5")
+                                       b.btn_Ebene4.PerformClick()
+                                       Using Antworte("OK")
+                                           Taste(b, zahlart)
+                                       End Using
+                                   End Sub)
+                    End Sub
+        zahle("Zimmer", z, Sub() z.btn_Abbruch.PerformClick())
+        zahle("Rabatt", n, Sub() n.btn_Abbruch.PerformClick())
+        zahle("Rabatt", n, Sub()
+                               n.btn_Nr1.PerformClick() : n.btn_Nr5.PerformClick() : n.btn_Nr0.PerformClick()
+                               n.btn_beenden.PerformClick()
+                           End Sub)
+        Assert.Equal(3, Kassenzeilen(3).Count)
+    End Sub
+
+    <Fact>
+    Public Sub Menge_tippen_nur_mit_Stornorecht()
+        HauptformTests.Buche(2, 2)
+        AmTisch(2, Sub(b)
+                       b.ListBox_Buchung.SelectedIndex = 0
+                       b.btn_modifikation.PerformClick()
+                       b.btn_Menge.PerformClick()
+                       If b.TextBox_preis.Enabled Then b.TextBox_preis.Text = "1"
+                       b.btn_preisok.PerformClick()
+                       b.btn_fertig.PerformClick()
+                   End Sub, "2222")
+        Assert.Equal(2.0, Kassenzeilen(2).Single().Menge)
+    End Sub
+
+    <Fact>
+    Public Sub Folgeartikel_ohne_Katalognummer_und_Artikel_ohne_Gruppe()
+        Dim mods As New List(Of String)
+        AmTisch(4, Sub(b)
+                       Dim nr = Function(a As String) Array.FindIndex(Artikelliste, Function(x) x.Artikelnummer = a)
+                       Artikelliste(nr("A201")).Artikelgruppe = ""
+                       Artikelliste(nr("A201")).FolgeartikelOpt = "M99,M10,M12"
+                       Artikelliste(nr("M10")).Artikelgruppe = ""
+                       b.btn_Ebene4.PerformClick() : Taste(b, "Preise") : Taste(b, "Terrasse")
+                       b.btn_Ebene2.PerformClick()
+                       Using Antworte("OK")
+                           Taste(b, "Schnitzel")
+                       End Using
+                       mods.AddRange(b.ListBox_Modifikationen.Items.Cast(Of String))
+                       Using Antworte("OK")
+                           b.ListBox_Modifikationen.SelectedIndex = 0
+                       End Using
+                       b.btn_fertig.PerformClick()
+                   End Sub)
+        Assert.Equal({"mit Zwiebel", "extra Sauce"}, mods.ToArray())
+        Assert.Equal({"Schnitzel=1", "mit Zwiebel=1"}, Kassenzeilen(4).Select(Function(r) r.Bezeichnung & "=" & r.Artikelgruppe).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Kumuliert_senden_fasst_gebuchte_Zeilen_nicht_zusammen()
+        AmTisch(6, Sub(b)
+                       Taste(b, "Bier 0,5") : Taste(b, "Bier 0,5")
+                       b.btn_fertig.PerformClick()
+                   End Sub)
+        AmTisch(6, Sub(b)
+                       ArtikelKumuliertSenden = True
+                       b.ListBox_Buchung.SelectedIndex = 0
+                       b.btn_Plus.PerformClick()
+                       b.btn_fertig.PerformClick()
+                       ArtikelKumuliertSenden = False
+                   End Sub)
+        Assert.Equal({2.0, 1.0}, Kassenzeilen(6).Select(Function(r) r.Menge).ToArray())
     End Sub
 
     <Fact>

@@ -160,7 +160,7 @@ Public Class HauptformTests
     Public Sub Setup_testet_speichert_und_Handelskassenmodus_gilt_in_der_Uebersicht()
         Dim f = Hauptform()
         Dim s = Forms.frm_Setup
-        Dim fehler As String = "", ok As String = ""
+        Dim fehler As String = "", ok As String = "", port As String = ""
         BeimZeigen(s, Sub()
                           s.TextBox_Portnummer.Text = "1"
                           s.btn_Test.PerformClick()
@@ -169,12 +169,16 @@ Public Class HauptformTests
                           s.CheckBox_Handelskassenmodus.Checked = True
                           s.btn_Test.PerformClick()
                           ok = s.lbl_status.Text
+                          s.TextBox_Portnummer.Text = "x"
+                          s.btn_Test.PerformClick()
+                          port = s.TextBox_Portnummer.Text
                           s.btn_beenden.PerformClick()
                       End Sub)
         f.btn_setup.PerformClick()
         Pruefe()
         Assert.Equal("Kasse ist nicht erreichbar", fehler)
         Assert.StartsWith("Verbindungsstatus: OK", ok)
+        Assert.Equal(Kasse.Port.ToString, port)
         Assert.True(Settings.Handelskassenmodus)
         Assert.Equal(Kasse.Port, Settings.Portnummer)
         f.Close()
@@ -232,6 +236,8 @@ Public Class HauptformTests
                                        plaene.Add(TischplanElemente(1).Tischnummer)
                                        TippeAufPlan(t, 300, 540)   ' PFEIL RECHTS of plan 2
                                        plaene.Add(TischplanElemente(1).Tischnummer)
+                                       TippeAufPlan(t, 200, 540)   ' PFEIL UNTEN of plan 3 redraws it
+                                       plaene.Add(TischplanElemente(1).Tischnummer)
                                        TippeAufPlan(t, 40, 540)    ' PFEIL LINKS of plan 3
                                        plaene.Add(TischplanElemente(1).Tischnummer)
                                        t.btn_plan1.PerformClick()
@@ -239,7 +245,7 @@ Public Class HauptformTests
                                        TippeAufPlan(t, 180, 130)   ' table 5
                                        text = t.btn_oeffnen.Text
                                    End Sub).Close()
-        Assert.Equal({1, 20, 30, 20, 1}, plaene.ToArray())
+        Assert.Equal({1, 20, 30, 30, 20, 1}, plaene.ToArray())
         Assert.Equal("T 5 öffnen", text)
     End Sub
 
@@ -270,9 +276,15 @@ Public Class HauptformTests
                                        Tippe(t, "13") : texte.Add(t.btn_oeffnen.Text)
                                        t.btn_Infobeleg.PerformClick()
                                        texte.Add(t.btn_Infobeleg.Text)
+                                       ' a list shown after typing 11 leaves no table chosen
+                                       Buche(11, 1)
+                                       Tippe(t, "11")
+                                       t.btn_belegteTische.PerformClick()
+                                       t.btn_Infobeleg.PerformClick()
                                    End Sub).Close()
         Assert.Equal({"öffnen", "T 13 öffnen", "Infobeleg"}, texte.ToArray())
         Assert.True(Kasse.WarteAufAusgabe("Infobeleg Tisch 13"))
+        Assert.False(Kasse.WarteAufAusgabe("Infobeleg Tisch 11", 1000))
     End Sub
 
     <Fact>

@@ -124,6 +124,7 @@ Public Class ModulTests
         ProgrammSettings.Portnummer = FreierPort()
         ProgrammSettings.ZweimalVersuchen = True
         Assert.Equal("Kasse ist nicht erreichbar", LadeAlleTischeTCP())
+        Assert.Equal(0.0, GetLagerStand("A201"))
 
         ' a register that takes the request and resets the connection: busy, retried up to three times
         Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
@@ -148,6 +149,23 @@ Public Class ModulTests
         Assert.Equal(3, versuche)
         l.Stop()
         server.Join()
+
+        ' a register that answers without the end marker and closes: a failed attempt, not an endless read
+        l = New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start()
+        ProgrammSettings.Portnummer = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+        ProgrammSettings.ZweimalVersuchen = False
+        server = New Threading.Thread(Sub()
+                                          Dim c = l.AcceptSocket()
+                                          c.Receive(New Byte(1023) {})
+                                          c.Send(Text.Encoding.ASCII.GetBytes("#TABLET01|CMD_CONNECTIONTEST|OK"))
+                                          c.Close()
+                                      End Sub)
+        server.Start()
+        Dim senden = Threading.Tasks.Task.Run(Function() TCPSenden("#TABLET01|CMD_CONNECTIONTEST|#"))
+        Assert.True(senden.Wait(5000))
+        Assert.Equal("COMFEHLER", senden.Result)
+        l.Stop()
         ProgrammSettings.Portnummer = Kasse.Port
 
         ' an error the register reports is handed on by the loader
