@@ -184,6 +184,9 @@ Public Class frm_Hauptform
         If fsw Is Nothing Then
             fsw = New IO.FileSystemWatcher
         End If
+        ' A missing data folder has nothing to watch; credit rounds then come from the timer and
+        ' the send button.
+        If Not Directory.Exists(My.Settings.flexX_Datenverzeichnis) Then Exit Sub
 
         With fsw
             ' The data folder's database; this tool's own inserts and updates also raise Changed.

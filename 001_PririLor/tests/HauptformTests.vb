@@ -218,6 +218,14 @@ Public Class HauptformTests
     End Sub
 
     <Fact>
+    Sub Ohne_Datenordner_startet_die_Synchronisation_trotzdem()
+        Einstellungen.flexX_Datenverzeichnis = Path.Combine(Daten, "fehlt")
+        Form.btn_Start.PerformClick()
+        Assert.True(Form.SerialPort1.IsOpen)
+        Assert.Equal("Synchronisation stoppen", Form.btn_Start.Text)
+    End Sub
+
+    <Fact>
     Sub Beenden_speichert_die_Fensterposition()
         Form.Left = 33
         Form.Top = 44
