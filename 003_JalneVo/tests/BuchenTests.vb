@@ -451,16 +451,17 @@ Public Class BuchenTests
                        F.btn_allergikerAbbrechen.PerformClick()
                        Druecke("Barcodescanner")
                        Assert.True(F.Panel_Barcode.Visible)
-                       For Each code In {"4711", "9001234000024"}
+                       For Each code In {"", "4711", "9001234000024"}   ' Enter auf leerem Feld bucht nichts
                            F.textbox_Barcode.Text = code
                            Ereignis(F.textbox_Barcode, "OnKeyUp", New KeyEventArgs(Keys.Enter))
-                           If code = "4711" Then Assert.Equal("nicht gefunden - nochmal scannen", F.Label8.Text)
+                           If code <> "9001234000024" Then Assert.Equal("nicht gefunden - nochmal scannen", F.Label8.Text)
                        Next
                        F.Button_BarcodeSchliessen.PerformClick()
                        Druecke("Fertig")
                    End Sub)
         Assert.Contains("Journal Tisch 18 Platz 0 (TABLET01, Anna): 1 x Tee [A131]", kasse.Ausgabe())
         Assert.Contains("Journal Tisch 18 Platz 0 (TABLET01, Anna): 1 x Bier 0,3 [A101]", kasse.Ausgabe())
+        Assert.DoesNotContain("[A100]", kasse.Ausgabe())
     End Sub
 
     <Fact>
@@ -573,6 +574,127 @@ Public Class BuchenTests
                    End Sub)
         Assert.Single(kasse.Ausgabe().Split(ChrW(10)), Function(z) z.StartsWith("Rechnung"))
         Assert.Contains("Bezahlt " & Geld(4.2) & " mit Zahlart 002 Bar", kasse.Ausgabe())
+    End Sub
+
+    <Fact>
+    Public Sub Menge_unter_die_gebuchte_nur_mit_Stornorecht()
+        Gebucht(25, "Bier 0,5")
+        Oeffne(25, Sub()
+                       F.ListBox_Buchung.SelectedIndex = 0
+                       F.btn_modifikation.PerformClick()
+                       F.btn_Menge.PerformClick()
+                       F.TextBox_preis.Text = "0"                 ' Anna hat kein Stornorecht
+                       F.btn_preisok.PerformClick()
+                       Assert.Equal(1.0, Zeilen().Single().Menge)
+                       F.btn_modifikation.PerformClick()
+                       F.btn_Menge.PerformClick()
+                       F.TextBox_preis.Text = "3"
+                       F.btn_preisok.PerformClick()
+                       Assert.Equal(3.0, Zeilen().Single().Menge)
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Leere_Artikelgruppe_bei_Preisebene_und_Modifikator()
+        Artikelliste(Array.FindIndex(Artikelliste, Function(a) a.Artikelnummer = "A100")).Artikelgruppe = ""
+        Artikelliste(Array.FindIndex(Artikelliste, Function(a) a.Artikelnummer = "M12")).Artikelgruppe = ""
+        Oeffne(26, Sub()
+                       Druecke("Zahlung") : Druecke("Preise") : Druecke("Terrasse") : Druecke("Getränke")
+                       Antworte("OK")
+                       Druecke("Bier 0,5")                       ' Gültigkeit 2 prüft die Gruppe
+                       Druecke("Speisen")
+                       Druecke("Schnitzel")
+                       Antworte("OK")
+                       F.ListBox_Modifikationen.SelectedIndex = 2   ' extra Sauce ohne Gruppe
+                       F.btn_fertig.PerformClick()
+                   End Sub)
+        Assert.Contains("1 x Bier 0,5 [A100]", kasse.Ausgabe())
+        Assert.Contains("1 x extra Sauce [M12]", kasse.Ausgabe())
+    End Sub
+
+    <Fact>
+    Public Sub Modifikatoren_nach_einer_unbekannten_Nummer()
+        Artikelliste(Array.FindIndex(Artikelliste, Function(a) a.Artikelnummer = "A201")).FolgeartikelOpt = "X99,M12,M13"
+        Oeffne(27, Sub()
+                       Druecke("Speisen")
+                       Druecke("Schnitzel")
+                       Assert.Equal({"extra Sauce", "Preiselbeeren"}, F.ListBox_Modifikationen.Items.Cast(Of String)().ToArray())
+                       F.ListBox_Modifikationen.SelectedIndex = 1
+                       F.btn_fertig.PerformClick()
+                   End Sub)
+        Assert.Contains("1 x Preiselbeeren [M13]", kasse.Ausgabe())
+    End Sub
+
+    <Fact>
+    Public Sub Fehlerantworten_bei_Lagerstand_Bild_und_Zimmer()
+        Oeffne(28, Sub()
+                       Druecke("Speisen")
+                       Using server As New AntwortServer("#TABLET01|CMD_GETLAGERSTAND|ERROR=Lager nicht erreichbar|#",
+                                                         "#TABLET01|CMD_PICTURE|ERROR=Bild nicht gespeichert|#",
+                                                         "#TABLET01|CMD_GETROOMS|OK|VALUE=0|#")
+                           Antworte("OK")
+                           Druecke("Kuchen")                     ' der Fehler wird gemeldet, gebucht wird trotzdem
+                           Assert.Equal("Kuchen (aus)", F.btn9.Text)
+                           F.btn_modifikation.PerformClick()
+                           F.btn_Handschriftlich.PerformClick()
+                           Maus("Down", 100, 100) : Maus("Move", 300, 100) : Maus("Up", 300, 100)
+                           Antworte("OK")
+                           F.btn_Speichern.PerformClick()
+                           Assert.True(String.IsNullOrEmpty(Zeilen().Single(Function(z) z.Bezeichnung = "Kuchen").HandschriftlichBildName))
+                           F.btn_AenderungAbbrechen.PerformClick()
+                           Druecke("Zahlung")
+                           Antworte("OK")
+                           Druecke("Zimmer")                     ' ohne Hotelanbindung keine Abrechnung
+                           Assert.True(F.Visible AndAlso F.Enabled)
+                           Assert.DoesNotContain(server.Anfragen, Function(a) a.Contains("CMD_BILLING"))
+                       End Using
+                       ProgrammSettings.Portnummer = kasse.Port
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Prozente_ueber_100_entsperren_den_Tisch()
+        Oeffne(29, Sub()
+                       Druecke("Tee")
+                       Druecke("Zahlung")
+                       Wenn(Function() Global.JalneVo.My.MyProject.Forms.frm_Nummerneingabe,
+                            Sub()
+                                Dim n = Global.JalneVo.My.MyProject.Forms.frm_Nummerneingabe
+                                n.btn_Nr1.PerformClick() : n.btn_Nr5.PerformClick() : n.btn_Nr0.PerformClick()
+                                n.btn_beenden.PerformClick()
+                            End Sub)
+                       Antworte("OK")
+                       Druecke("Rabatt")
+                       Assert.False(F.Visible)
+                   End Sub)
+        Assert.DoesNotContain("Rechnung", kasse.Ausgabe())
+        ProgrammSettings.GeraeteID = "TABLET02"
+        Assert.Equal("", Opentable(29))
+        ProgrammSettings.GeraeteID = "TABLET01"
+    End Sub
+
+    <Fact>
+    Public Sub Kumuliert_senden_bucht_eine_gebuchte_Zeile_nicht_noch_einmal()
+        ArtikelKumuliertSenden = True
+        Gebucht(30, "Bier 0,5")
+        Gebucht(30, "Bier 0,5")
+        Oeffne(30, Sub()
+                       F.ListBox_Buchung.SelectedIndex = 0
+                       F.btn_Plus.PerformClick()
+                       Druecke("Fertig")
+                   End Sub)
+        ArtikelKumuliertSenden = False
+        Assert.Equal(3, kasse.Ausgabe().Split(ChrW(10)).Count(Function(z) z.StartsWith("Journal Tisch 30") AndAlso z.Contains(": 1 x Bier 0,5")))
+        Assert.DoesNotContain("2 x Bier 0,5", kasse.Ausgabe())
+    End Sub
+
+    <Fact>
+    Public Sub Bilddatei_wird_nach_dem_Umwandeln_freigegeben()
+        Dim datei = IO.Path.GetTempFileName()
+        IO.File.WriteAllBytes(datei, {1, 2, 3})
+        Assert.Equal("AQID", F.ImageFileToBase64(datei))
+        Using IO.File.Open(datei, IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.None) : End Using
+        IO.File.Delete(datei)
     End Sub
 
 End Class

@@ -94,6 +94,19 @@ Public Class ModulTests
     End Sub
 
     <Fact>
+    Public Sub TCPSenden_meldet_eine_vor_dem_Ende_getrennte_Antwort()
+        Using server As New AntwortServer("#TABLET01|CMD_CONNECTIONTEST|OK")
+            ProgrammSettings.ZweimalVersuchen = False
+            Dim ergebnis As String = Nothing
+            Dim t As New Threading.Thread(Sub() ergebnis = TCPSenden("#TABLET01|CMD_CONNECTIONTEST|#")) With {.IsBackground = True}
+            t.Start()
+            Assert.True(t.Join(10000), "TCPSenden hängt")
+            Assert.Equal("COMFEHLER", ergebnis)
+            Assert.Equal("Kasse ist beschäftigt", GlobalCommError)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Demoentscheidung_in_LadeSettingsTCP()
         Using server As New AntwortServer(
             "#TABLET01|CMD_LOADSETTINGS|OK|DATA=" & D("KasseRevisionsnummer", "004", "KasseVollversion", "False", "MobileDeviceLizensiert", "True", "TischplanName1", "Terrasse", "SplittTouchEbene", "3") & "|#",

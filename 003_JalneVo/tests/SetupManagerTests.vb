@@ -13,6 +13,14 @@ Public Class SetupManagerTests
         Formulare.frm_Setup = Nothing
         Dim s = Formulare.frm_Setup
         s.Show()
+        ' ein leerer Port wird abgewiesen, bevor eine Einstellung übernommen wird
+        ProgrammSettings.Portnummer = kasse.Port
+        s.TextBox_Servername.Text = "127.0.0.2"
+        s.TextBox_Portnummer.Text = ""
+        s.btn_Test.PerformClick()
+        Assert.Equal("Portnummer ungültig", s.lbl_status.Text)
+        Assert.True(s.btn_beenden.Enabled)
+        Assert.Equal(("127.0.0.1", kasse.Port), (ProgrammSettings.Serveradresse, ProgrammSettings.Portnummer))
         s.TextBox_Servername.Text = "127.0.0.1"
         s.TextBox_Portnummer.Text = kasse.Port.ToString
         s.ComboBox_DeviceID.Text = "DEVICE03"

@@ -36,12 +36,14 @@ Public Class TischuebersichtTests
         ue.btn_plan1.PerformClick()
         Assert.True(ue.PictureBox1.Visible)
         Assert.Equal(6, ProgrammSettings.ArtDerTischAnsicht)
+        Dim ersterPlan = ue.PictureBox1.Image
         KlickeAufPlan("", 2)
         Assert.Equal("T 2 öffnen", ue.btn_oeffnen.Text)
         Assert.Equal(2, Tischnummer)
         KlickeAufPlan("PFEIL RECHTS")
         Assert.Equal(7, ProgrammSettings.ArtDerTischAnsicht)
         Assert.Contains(TischplanElemente, Function(t) t.Tischnummer = 29)
+        Assert.Throws(Of ArgumentException)(Function() ersterPlan.Width)   ' das ersetzte Bild ist freigegeben
         KlickeAufPlan("PFEIL LINKS")
         Assert.Equal(6, ProgrammSettings.ArtDerTischAnsicht)
         ' Nach einer Liste führt der Pfeil zum Plan neben dem zuletzt gezeigten (eine Fehlermeldung wird geschlossen)
@@ -68,6 +70,11 @@ Public Class TischuebersichtTests
         Assert.Equal({"Huber Franz", "Maier Berta", "Gruber Sepp"}, ue.ListBox_Tische.Items.Cast(Of String).Select(Function(z) z.Split("|"c)(2).Trim()))
         ue.btn_belegteTische.PerformClick()
         Assert.Contains("0007 | " & Strings.Right("00000" & FormatNumber(3, 2), 8) & " | ", ue.ListBox_Tische.Items.Cast(Of String))
+        ' nach dem Wechsel der Liste ist kein Tisch gewählt: kein Infobeleg für den vorher gewählten
+        ue.ListBox_Tische.SelectedIndex = ue.ListBox_Tische.Items.Cast(Of String).ToList().FindIndex(Function(z) z.StartsWith("0007"))
+        ue.btn_Stammgast.PerformClick()
+        ue.btn_Infobeleg.PerformClick()
+        Assert.False(kasse.WarteAufAusgabe("Infobeleg Tisch 7", 1000))
         ue.btn_eigeneTische.PerformClick()
         Assert.Equal(5, LetzterNumerischerTischplan)
         ue.ListBox_Tische.SelectedIndex = ue.ListBox_Tische.Items.Cast(Of String).ToList().FindIndex(Function(z) z.StartsWith("0007"))
