@@ -36,8 +36,8 @@ Public Class frm_Einstellungen
         frm_hauptform.AnlagenArtikelBezeichnung(15) = RA5.Text
         frm_hauptform.AnlagenArtikelBezeichnung(16) = RA6.Text
 
-        FuelleComboBoxMitComSchnittstellen(ComboBox_com)
         My.Settings.comport = ComboBox_com.Text
+        FuelleComboBoxMitComSchnittstellen(ComboBox_com)
         My.Settings.comparitaet = ComboBox_Paritaet.Text
 
         ' Non-numeric text falls back to the designer defaults, so the Integer conversions below

@@ -584,7 +584,8 @@ Public Class frm_hauptform
 
         Empfang = Strings.Left(Trim(Empfangspuffer), 1)
 
-        If Empfang = "E" Then
+        ' "ERROR" (a frame cut short) starts with the request letter but is no request.
+        If Empfang = "E" And Empfangspuffer <> "ERROR" Then
             lbl_Empfang.Text = lbl_Empfang.Text & "Von Kasse: >" & Empfangspuffer & "<" & vbCrLf
             AnzeigeCount = AnzeigeCount + 1
 
@@ -601,12 +602,16 @@ Public Class frm_hauptform
                 'Wähle nächsten Artikel aus Sendeliste
                 '-----------------------------------------
                 Artikelnummer = "0000"
+                Dim Kellner As Integer, Tisch As Integer
                 ' The queue is taken from slot 1 upward, so the oldest tap goes first. The taken
                 ' slot is set to 0 and left as a gap, because AddArtikel always appends after the
                 ' highest occupied slot.
                 For i = 1 To 100
                     If SendeListe(i) <> 0 Then
                         Artikelnummer = AnlagenArtikelNummer(SendeListe(i))
+                        ' The record carries the waiter and table stored with the tap.
+                        Kellner = SendeListeKellner(i)
+                        Tisch = SendeListeTisch(i)
                         SendeListe(i) = 0
                         Exit For
                     End If
@@ -639,28 +644,32 @@ Public Class frm_hauptform
                 ' its field beyond the fixed width.
                 If Not IsNumeric(ComboBox_Tisch.Text) Then ComboBox_Tisch.Text = "1"
 
+                If Artikelnummer = "0000" Then
+                    Kellner = CInt(ComboBox_Kellner.Text)
+                    Tisch = CInt(ComboBox_Tisch.Text)
+                End If
 
                 'Datensatz prüfen (Art der Gestaltung des Datensatzes)
                 '-----------------------------------------------------
                 Select Case My.Settings.datenformat
                     Case "KKAAAAMMMTTT"
                         '{Bediener(KK)}{Artikelnummer(AAAA)}{Menge(MMM)}{Tisch(TTT)}
-                        Datensatz = Format(CInt(ComboBox_Kellner.Text), "00") & Artikelnummer & "001" & Format(CInt(ComboBox_Tisch.Text), "000")
+                        Datensatz = Format(Kellner, "00") & Artikelnummer & "001" & Format(Tisch, "000")
                     Case "KKAAAAMMMTTT:HHMMDDMM"
                         '{Bediener(KK)}{Artikelnummer(AAAA)}{Menge(MMM)}{Tisch(TTT)}
-                        Datensatz = Format(CInt(ComboBox_Kellner.Text), "00") & Artikelnummer & "001" & Format(CInt(ComboBox_Tisch.Text), "000") & ":12121212"
+                        Datensatz = Format(Kellner, "00") & Artikelnummer & "001" & Format(Tisch, "000") & ":12121212"
                     Case "KKAAAATTT"
                         '{Bediener(KK)}{Artikelnummer(AAAA)}{Tisch(TTT)}
-                        Datensatz = Format(CInt(ComboBox_Kellner.Text), "00") & Artikelnummer & Format(CInt(ComboBox_Tisch.Text), "000")
+                        Datensatz = Format(Kellner, "00") & Artikelnummer & Format(Tisch, "000")
                     Case "KKAAAATTT:HHMMDDMM"
                         '{Bediener(KK)}{Artikelnummer(AAAA)}{Tisch(TTT)}
-                        Datensatz = Format(CInt(ComboBox_Kellner.Text), "00") & Artikelnummer & Format(CInt(ComboBox_Tisch.Text), "000") & ":12121212"
+                        Datensatz = Format(Kellner, "00") & Artikelnummer & Format(Tisch, "000") & ":12121212"
                     Case "KKAAAAMMM"
                         '{Bediener(KK)}{Artikelnummer(AAAA)}{Menge(MMM)}
-                        Datensatz = Format(CInt(ComboBox_Kellner.Text), "00") & Artikelnummer & "001"
+                        Datensatz = Format(Kellner, "00") & Artikelnummer & "001"
                     Case "KKAAAAMMM:HHMMDDMM"
                         '{Bediener(KK)}{Artikelnummer(AAAA)}{Menge(MMM)}
-                        Datensatz = Format(CInt(ComboBox_Kellner.Text), "00") & Artikelnummer & "001:12121212"
+                        Datensatz = Format(Kellner, "00") & Artikelnummer & "001:12121212"
                     Case Else
                         ' An unknown format setting yields the nine-zero record.
                         Datensatz = "000000000"
@@ -801,6 +810,9 @@ Public Class frm_hauptform
         Else
 
             paketgefunden = False
+            ' As in the tick, the boxes fall back to "1" for the CInt calls below.
+            If Not IsNumeric(ComboBox_Kellner.Text) Then ComboBox_Kellner.Text = "1"
+            If Not IsNumeric(ComboBox_Tisch.Text) Then ComboBox_Tisch.Text = "1"
             For i = 100 To 1 Step -1
                 If SendeListe(i) <> 0 Then
                     paketgefunden = True

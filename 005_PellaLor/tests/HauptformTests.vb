@@ -89,8 +89,10 @@ Public Class HauptformTests
 
     <Fact> Public Sub Artikeltasten_buchen_im_Debit_und_nehmen_Kredit_im_Kreditmodus()
         Dim f = Starte()
+        f.ComboBox_Tisch.Text = ""
         Klick(f.lbl_L1) : Klick(f.lbl_R1)
         Assert.Equal({1, 11, 0}, f.SendeListe.Skip(1).Take(3))
+        Assert.Equal(1, f.SendeListeTisch(1))
         Assert.Equal("2 Artikel im Sendepuffer", f.lbl_entnommeneArtikel.Text)
         f = Starte(kredit:=True)
         f.AnlagenFreigabeAnzahl(1) = 1
@@ -203,15 +205,25 @@ Public Class HauptformTests
 
     <Fact> Public Sub Datensatz_je_Datenformat()
         Dim f = Starte(oeffnen:=True)
-        f.ComboBox_Kellner.Text = "16" : f.ComboBox_Tisch.Text = "222"
         For Each fall In {"KKAAAAMMMTTT=161001001222", "KKAAAAMMMTTT:HHMMDDMM=161001001222:12121212",
                           "KKAAAATTT=161001222", "KKAAAATTT:HHMMDDMM=161001222:12121212", "KKAAAAMMM=161001001",
                           "KKAAAAMMM:HHMMDDMM=161001001:12121212", "Debit:=000000000"}
             Settings.datenformat = fall.Split("="c)(0)
+            f.ComboBox_Kellner.Text = "16" : f.ComboBox_Tisch.Text = "222"
             f.AddArtikel(1)
+            f.ComboBox_Kellner.Text = "3" : f.ComboBox_Tisch.Text = "4"
             Assert.Equal(fall.Split("="c)(1), Frage("E"))
             Kasse.Write("R") : Pumpe(Function() f.OldDatensatz = "")
         Next
+    End Sub
+
+    <Fact> Public Sub Abgebrochener_Rahmen_sendet_keinen_Datensatz()
+        Dim f = Starte(oeffnen:=True)
+        f.AddArtikel(1)
+        Kasse.Write("K0003")
+        Pumpe(Function() Kasse.BytesToRead > 0, 5)
+        Assert.Equal(0, Kasse.BytesToRead)
+        Assert.Equal(1, f.SendeListe(1))
     End Sub
 
     <Fact> Public Sub Warteschlange_aelteste_zuerst_neue_hinter_die_letzte_belegte()
