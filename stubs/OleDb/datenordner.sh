@@ -1,7 +1,7 @@
 #!/bin/sh
 # Makes the data folder for a try of 001_PririLor from the schema (and example data) beside the
 # stand-in: DIR/c:\bonitflexx (default DIR: the working directory), a folder of that literal name,
-# which 001's file watcher watches (it names "c:\bonitflexx" relative to its working directory).
+# to be picked as 001's data folder (its file watcher watches that folder).
 # 001 opens Schankanlage.mdb, the watcher's filter is schankanlage.mdb; Linux tells the two names
 # apart, so the file is schankanlage.mdb with Schankanlage.mdb as a link to it.
 # A folder that already holds Schankanlage.mdb is left as it is. Needs sqlite3.
