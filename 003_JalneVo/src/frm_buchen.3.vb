@@ -549,7 +549,7 @@ Partial Public Class frm_buchen
 
                     Dim KundenID As String = ""
                     ' Room charge requires a chosen room. An empty choice only saves the table
-                    ' through SperreTisch with "False" and does not settle it.
+                    ' through SendTable and does not settle it.
                     If Zahlungsarten(Zahlarty).aufZimmer = True Then
                         Dim zimmertest As String
                         zimmertest = GetRooms()
@@ -559,7 +559,7 @@ Partial Public Class frm_buchen
                             If ZimmerNummerEingabe = "" Then
                                 MsgBox("Ohne Zimmerauswahl ist keine Abrechnung auf diese Zahlungsart möglich. Tisch wird nur gespeichert, jedoch nicht abgeschlossen!")
 
-                                Sperrfehler = SperreTisch(Tischnummer, "False")
+                                Sperrfehler = SendTable(Tischnummer)
                                 If Sperrfehler <> "" Then MsgBox(Sperrfehler)
                                 Cursor.Current = Cursors.Default
                                 Me.Enabled = True
@@ -593,7 +593,7 @@ Partial Public Class frm_buchen
                             If AnzahlOrOption < 0 Or AnzahlOrOption > 100 Then
                                 AnzahlOrOption = 0
                                 MsgBox("Prozentabzüge nur über 0% und bis 100% möglich. Tisch wird nur gespeichert, jedoch nicht abgerechnet!")
-                                Sperrfehler = SperreTisch(Tischnummer, "False")
+                                Sperrfehler = SendTable(Tischnummer)
                                 If Sperrfehler <> "" Then MsgBox(Sperrfehler)
                                 Cursor.Current = Cursors.Default
                                 Me.Enabled = True
@@ -605,7 +605,7 @@ Partial Public Class frm_buchen
                             AnzahlOrOption = 0
                             MsgBox("Ohne Prozenteingabe keine Abrechnung auf diese Zahlungsart möglich. Tisch wird nur gespeichert, jedoch nicht abgerechnet!")
 
-                            Sperrfehler = SperreTisch(Tischnummer, "False")
+                            Sperrfehler = SendTable(Tischnummer)
                             If Sperrfehler <> "" Then MsgBox(Sperrfehler)
                             Cursor.Current = Cursors.Default
                             Me.Enabled = True

@@ -652,15 +652,15 @@ Public Class BuchenTests
                    End Sub)
     End Sub
 
-    <Fact>
-    Public Sub Prozente_ueber_100_entsperren_den_Tisch()
+    <Theory, InlineData(False), InlineData(True)>
+    Public Sub Abgelehnte_Prozente_speichern_und_entsperren_den_Tisch(leer As Boolean)
         Oeffne(29, Sub()
                        Druecke("Tee")
                        Druecke("Zahlung")
                        Wenn(Function() Global.JalneVo.My.MyProject.Forms.frm_Nummerneingabe,
                             Sub()
                                 Dim n = Global.JalneVo.My.MyProject.Forms.frm_Nummerneingabe
-                                n.btn_Nr1.PerformClick() : n.btn_Nr5.PerformClick() : n.btn_Nr0.PerformClick()
+                                If Not leer Then n.btn_Nr1.PerformClick() : n.btn_Nr5.PerformClick() : n.btn_Nr0.PerformClick()
                                 n.btn_beenden.PerformClick()
                             End Sub)
                        Antworte("OK")
@@ -671,6 +671,7 @@ Public Class BuchenTests
         ProgrammSettings.GeraeteID = "TABLET02"
         Assert.Equal("", Opentable(29))
         ProgrammSettings.GeraeteID = "TABLET01"
+        Assert.Equal(1.0, Zeilen().Single(Function(z) z.Bezeichnung = "Tee").Menge)
     End Sub
 
     <Fact>
