@@ -83,7 +83,7 @@ Partial Public Class frm_buchen
             TischArtikelListe(aktuellbuchungsid).InterneSubID = -1
             ' Here the whole row moves, and every sub-item found in slots 1 to 1000 follows it to
             ' the target seat.
-            For q As Integer = 1 To 1000
+            For q As Integer = 1 To MaxArtikelAufTischEver
                 If TischArtikelListe(q).InterneSubID = TischArtikelListe(aktuellbuchungsid).InterneID Then
                     ' SubPosten gehören nun zum neuen Platz:
                     TischArtikelListe(q).Untertisch = TischArtikelListe(aktuellbuchungsid).Untertisch
@@ -147,7 +147,7 @@ Partial Public Class frm_buchen
 
     Sub ZeigeFernabruf()
         ListBox_Fernabruf.Items.Clear()
-        For q As Integer = 1 To 1000
+        For q As Integer = 1 To MaxArtikelAufTischEver
             ' The display slots run from 1 with no gaps, so the first empty Buchungsnummer ends
             ' the list. "# " marks entries called up, and two spaces keep the other entries
             ' aligned.
@@ -489,7 +489,7 @@ Partial Public Class frm_buchen
         Dim beleguntschnthanden As Boolean = False
         ' Every table slot is checked for a non-zero quantity. The split view opens only if one is
         ' found.
-        For q As Integer = 1 To 1000
+        For q As Integer = 1 To MaxArtikelAufTischEver
             If Not TischArtikelListe(q).Menge = 0 Then
                 beleguntschnthanden = True
                 Exit For
