@@ -441,13 +441,13 @@ Public Class BuchenTests
     End Sub
 
     <Fact>
-    Public Sub Menge_tippen_nur_mit_Stornorecht()
+    Public Sub Menge_unter_die_gebuchte_nur_mit_Stornorecht()
         HauptformTests.Buche(2, 2)
         AmTisch(2, Sub(b)
                        b.ListBox_Buchung.SelectedIndex = 0
                        b.btn_modifikation.PerformClick()
                        b.btn_Menge.PerformClick()
-                       If b.TextBox_preis.Enabled Then b.TextBox_preis.Text = "1"
+                       b.TextBox_preis.Text = "1"
                        b.btn_preisok.PerformClick()
                        b.btn_fertig.PerformClick()
                    End Sub, "2222")
