@@ -293,6 +293,7 @@ Partial Public Class frm_buchen
             Panel_Inputbox.Height = Me.Height
             Panel_Inputbox.Width = Me.Width
             Panel_Inputbox.Visible = True
+            TextBox_preis.Enabled = True
             TextBox_preis.Text = ""
             ' The panel is sized to the whole form. It shows the normal price Preis1 next to the
             ' price of the current level.

@@ -237,10 +237,9 @@ Partial Public Class frm_buchen
         ' The mode is read back from the heading text. btn_Menge_Click writes "Menge ändern für …"
         ' and ZeigePreisAenderung writes "Preis für …", so changing either heading changes which
         ' field gets written. In quantity mode the panel closes even on non-numeric input, leaving
-        ' Menge as it was; as with btn_minusmenge, only cancel or manager rights may go below the
-        ' amount already booked. In price mode the panel stays open until a number is entered.
+        ' Menge as it was. In price mode the panel stays open until a number is entered.
         If Strings.Left(lbl_preiseingeben.Text, 5) = "Menge" Then
-            If IsNumeric(TextBox_preis.Text) AndAlso (PDABediener.StornoRecht Or PDABediener.ManagerRecht Or CDbl(TextBox_preis.Text) >= TischArtikelListe(AktiveBuchungsID).MengeSchonGebucht) Then
+            If IsNumeric(TextBox_preis.Text) Then
                 TischArtikelListe(AktiveBuchungsID).Menge = TextBox_preis.Text
             End If
             AktualisiereBuchungsListBox()
@@ -270,7 +269,8 @@ Partial Public Class frm_buchen
         Panel_Inputbox.Width = Me.Width
         Panel_Inputbox.Visible = True
         TextBox_preis.Text = TischArtikelListe(AktiveBuchungsID).Menge.ToString
-        TextBox_preis.Enabled = True
+        ' Only staff with cancel or manager rights may type a quantity; the others use plus and minus.
+        TextBox_preis.Enabled = PDABediener.StornoRecht Or PDABediener.ManagerRecht
         lbl_preiseingeben.Text = "Menge ändern für " + TischArtikelListe(AktiveBuchungsID).Bezeichnung
         lbl_preiseingabe.Text = "Aktuelle Menge: " + TischArtikelListe(AktiveBuchungsID).Menge.ToString
         btn_preisok.Focus()

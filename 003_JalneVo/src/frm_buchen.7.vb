@@ -105,54 +105,56 @@ Partial Public Class frm_buchen
 
 #Region "Button_numerisch"
 
+    ' The keys type into TextBox_preis only while it is enabled, as the keyboard does.
+
     Private Sub btn_Nr7_Click(sender As Object, e As EventArgs) Handles btn_Nr7.Click
-        TextBox_preis.Text = TextBox_preis.Text + "7"
+        If TextBox_preis.Enabled Then TextBox_preis.Text = TextBox_preis.Text + "7"
     End Sub
 
     Private Sub btn_Nr8_Click(sender As Object, e As EventArgs) Handles btn_Nr8.Click
-        TextBox_preis.Text = TextBox_preis.Text + "8"
+        If TextBox_preis.Enabled Then TextBox_preis.Text = TextBox_preis.Text + "8"
     End Sub
 
     Private Sub btn_Nr9_Click(sender As Object, e As EventArgs) Handles btn_Nr9.Click
-        TextBox_preis.Text = TextBox_preis.Text + "9"
+        If TextBox_preis.Enabled Then TextBox_preis.Text = TextBox_preis.Text + "9"
     End Sub
 
     Private Sub btn_Nr4_Click(sender As Object, e As EventArgs) Handles btn_Nr4.Click
-        TextBox_preis.Text = TextBox_preis.Text + "4"
+        If TextBox_preis.Enabled Then TextBox_preis.Text = TextBox_preis.Text + "4"
     End Sub
 
     Private Sub btn_Nr5_Click(sender As Object, e As EventArgs) Handles btn_Nr5.Click
-        TextBox_preis.Text = TextBox_preis.Text + "5"
+        If TextBox_preis.Enabled Then TextBox_preis.Text = TextBox_preis.Text + "5"
     End Sub
 
     Private Sub btn_Nr6_Click(sender As Object, e As EventArgs) Handles btn_Nr6.Click
-        TextBox_preis.Text = TextBox_preis.Text + "6"
+        If TextBox_preis.Enabled Then TextBox_preis.Text = TextBox_preis.Text + "6"
     End Sub
 
     Private Sub btn_Nr1_Click(sender As Object, e As EventArgs) Handles btn_Nr1.Click
-        TextBox_preis.Text = TextBox_preis.Text + "1"
+        If TextBox_preis.Enabled Then TextBox_preis.Text = TextBox_preis.Text + "1"
     End Sub
 
     Private Sub btn_Nr2_Click(sender As Object, e As EventArgs) Handles btn_Nr2.Click
-        TextBox_preis.Text = TextBox_preis.Text + "2"
+        If TextBox_preis.Enabled Then TextBox_preis.Text = TextBox_preis.Text + "2"
     End Sub
 
     Private Sub btn_Nr3_Click(sender As Object, e As EventArgs) Handles btn_Nr3.Click
-        TextBox_preis.Text = TextBox_preis.Text + "3"
+        If TextBox_preis.Enabled Then TextBox_preis.Text = TextBox_preis.Text + "3"
     End Sub
 
     Private Sub btn_Nr0_Click(sender As Object, e As EventArgs) Handles btn_Nr0.Click
-        TextBox_preis.Text = TextBox_preis.Text + "0"
+        If TextBox_preis.Enabled Then TextBox_preis.Text = TextBox_preis.Text + "0"
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         ' Commas are removed before the point is appended, so "12" becomes "12.".
-        TextBox_preis.Text = Replace(TextBox_preis.Text, ",", "") + "."
+        If TextBox_preis.Enabled Then TextBox_preis.Text = Replace(TextBox_preis.Text, ",", "") + "."
     End Sub
 
     Private Sub btn_DEL_Click(sender As Object, e As EventArgs) Handles btn_DEL.Click
         ' This clears the whole price, not just the last digit.
-        TextBox_preis.Text = ""
+        If TextBox_preis.Enabled Then TextBox_preis.Text = ""
     End Sub
 
 #End Region

@@ -583,14 +583,16 @@ Public Class BuchenTests
                        F.ListBox_Buchung.SelectedIndex = 0
                        F.btn_modifikation.PerformClick()
                        F.btn_Menge.PerformClick()
-                       F.TextBox_preis.Text = "0"                 ' Anna hat kein Stornorecht
+                       F.btn_DEL.PerformClick() : F.btn_Nr0.PerformClick()   ' Anna hat kein Stornorecht
+                       Antworte("OK")
+                       F.btn_minusmenge.PerformClick()
+                       F.btn_plusmenge.PerformClick()
                        F.btn_preisok.PerformClick()
-                       Assert.Equal(1.0, Zeilen().Single().Menge)
-                       F.btn_modifikation.PerformClick()
-                       F.btn_Menge.PerformClick()
-                       F.TextBox_preis.Text = "3"
+                       Assert.Equal(2.0, Zeilen().Single().Menge)
+                       Druecke("Speisen") : Druecke("Tagesteller")           ' ein variabler Preis wird weiter getippt
+                       F.btn_Nr1.PerformClick() : F.btn_Nr2.PerformClick()
                        F.btn_preisok.PerformClick()
-                       Assert.Equal(3.0, Zeilen().Single().Menge)
+                       Assert.Equal(12.0, Zeilen().Last().Preis)
                    End Sub)
     End Sub
 

@@ -303,6 +303,7 @@ Partial Public Class frm_buchen
             Panel_Inputbox.Height = Panel_Touchtasten.Height
             Panel_Inputbox.Width = Panel_Touchtasten.Width
             Panel_Inputbox.Visible = True
+            TextBox_preis.Enabled = True
             TextBox_preis.Text = ""
             lbl_preiseingeben.Text = "Preis für " & TischArtikelListe(AktiveBuchungsID).Bezeichnung
             lbl_preiseingabe.Text = "Normalpreis: " & FormatNumber(TischArtikelListe(AktiveBuchungsID).Normalpreis, 2) & vbCrLf & "aktueller Preis: " & FormatNumber(TischArtikelListe(AktiveBuchungsID).Preis, 2)

@@ -218,8 +218,7 @@ Partial Public Class frm_buchen
         ' either text changes the branch taken here.
         If Strings.Left(lbl_preiseingeben.Text, 5) = "Menge" Then
             'Mengen-Änderung
-            ' As with btn_minusmenge, only Storno or Manager rights may go below the booked amount.
-            If IsNumeric(TextBox_preis.Text) AndAlso (PDABediener.StornoRecht Or PDABediener.ManagerRecht Or CDbl(TextBox_preis.Text) >= TischArtikelListe(AktiveBuchungsID).MengeSchonGebucht) Then
+            If IsNumeric(TextBox_preis.Text) Then
                 TischArtikelListe(AktiveBuchungsID).Menge = TextBox_preis.Text
             End If
             AktualisiereBuchungsListBox()
@@ -249,7 +248,8 @@ Partial Public Class frm_buchen
         Panel_Inputbox.Width = Panel_Touchtasten.Width
         Panel_Inputbox.Visible = True
         TextBox_preis.Text = TischArtikelListe(AktiveBuchungsID).Menge.ToString
-        TextBox_preis.Enabled = True
+        ' Only staff who may void can type a quantity; everyone else uses plus and minus.
+        TextBox_preis.Enabled = PDABediener.StornoRecht Or PDABediener.ManagerRecht
         lbl_preiseingeben.Text = "Menge ändern für " & TischArtikelListe(AktiveBuchungsID).Bezeichnung
         lbl_preiseingabe.Text = "Aktuelle Menge: " & TischArtikelListe(AktiveBuchungsID).Menge.ToString
         btn_preisok.Focus()

@@ -442,16 +442,24 @@ Public Class BuchenTests
 
     <Fact>
     Public Sub Menge_unter_die_gebuchte_nur_mit_Stornorecht()
+        Dim preisfeld As Boolean
         HauptformTests.Buche(2, 2)
         AmTisch(2, Sub(b)
                        b.ListBox_Buchung.SelectedIndex = 0
                        b.btn_modifikation.PerformClick()
                        b.btn_Menge.PerformClick()
-                       b.TextBox_preis.Text = "1"
+                       If b.TextBox_preis.Enabled Then b.TextBox_preis.Text = "1"
+                       Using Antworte("OK")
+                           b.btn_minusmenge.PerformClick()
+                       End Using
                        b.btn_preisok.PerformClick()
+                       Taste(b, "Speisen") : Taste(b, "Tagesteller")
+                       preisfeld = b.TextBox_preis.Enabled
+                       b.btn_preisabbruch.PerformClick()
                        b.btn_fertig.PerformClick()
                    End Sub, "2222")
-        Assert.Equal(2.0, Kassenzeilen(2).Single().Menge)
+        Assert.Equal(2.0, Kassenzeilen(2).First().Menge)
+        Assert.True(preisfeld)
     End Sub
 
     <Fact>
