@@ -474,6 +474,9 @@ Public Class frm_Hauptform
                             myCommand.Parameters.AddWithValue("@BedienerName", mdl_Datenbank.Bediener(Empfang_Bediener).Name)
                             myCommand.Parameters.AddWithValue("@BedienerNummer", Empfang_Bediener.ToString)
                             myCommand.ExecuteNonQuery()
+                        Catch ex As Exception
+                            ' The record is listed as not booked and the tick goes on.
+                            ListBox_Status.Items.Add("Nicht gebucht: " & ex.Message)
                         Finally
                             myConnect.Close()
                         End Try
@@ -628,6 +631,10 @@ Public Class frm_Hauptform
                 SchankanlagenArtikel(A).Tisch = CType(readerobject("Tisch"), Integer)
                 SchankanlagenArtikel(A).BedienerNummer = CType(readerobject("BedienerNummer"), Integer)
             Loop
+        Catch ex As Exception
+            ' No credit goes out this round; the tick goes on.
+            ListBox_Status.Items.Add("Kredit nicht gelesen: " & ex.Message)
+            A = 0
         Finally
             If Not readerobject Is Nothing Then readerobject.Close()
             connectiontoDBFile.Close()

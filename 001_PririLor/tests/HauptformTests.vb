@@ -191,6 +191,24 @@ Public Class HauptformTests
         Assert.Equal({"False"}, Verarbeitet())
     End Sub
 
+    ' A credit row with an empty table and a record that cannot be stored are listed; the timer runs on.
+    <Fact>
+    Sub Datenbankfehler_werden_gemeldet_und_die_Synchronisation_laeuft_weiter()
+        Form.btn_Start.PerformClick()
+        Ausfuehren(Schankanlage, "INSERT INTO Schankanlage (Datum, PLU, SchankanlagenPLU, Menge, BedienerName, BedienerNummer, verarbeitet, kredit) VALUES (?, '101', 1001, 2, 'Anna', 1, FALSE, TRUE)", Now.ToString())
+        Form.SendKreditBit = True
+        Takt(Form)
+        Assert.Contains("Kredit nicht gelesen", Liste())
+        Assert.True(Form.Timer1.Enabled)
+        Ausfuehren(Schankanlage, "DROP TABLE Schankanlage")
+        Leitung.Anlage.Write("022002003007")
+        Takt(Form)
+        Assert.EndsWith("ER", Leitung.Empfangen())
+        Assert.Contains("Nicht gebucht", Liste())
+        Assert.True(Form.Timer1.Enabled)
+        Form.btn_Start.PerformClick()
+    End Sub
+
     <Fact>
     Sub Senden_startet_eine_Kreditrunde()
         Kredit(2)
