@@ -35,8 +35,8 @@ Public Class HauptformTests
         Return Zeilen(Schankanlage, "SELECT * FROM Schankanlage WHERE kredit = FALSE", "PLU", "SchankanlagenPLU", "Menge", "Tisch", "BedienerName", "BedienerNummer", "verarbeitet")
     End Function
 
-    Sub Kredit(Menge As Integer)
-        Ausfuehren(Schankanlage, "INSERT INTO Schankanlage (Datum, PLU, SchankanlagenPLU, Menge, Tisch, BedienerName, BedienerNummer, verarbeitet, kredit) VALUES (?, '101', 1001, ?, 5, 'Anna', 1, FALSE, TRUE)", Now.ToString(), Menge)
+    Sub Kredit(Menge As Integer, Optional Tisch As Object = 5)
+        Ausfuehren(Schankanlage, "INSERT INTO Schankanlage (Datum, PLU, SchankanlagenPLU, Menge, Tisch, BedienerName, BedienerNummer, verarbeitet, kredit) VALUES (?, '101', 1001, ?, ?, 'Anna', 1, FALSE, TRUE)", Now.ToString(), Menge, Tisch)
     End Sub
 
     Function Verarbeitet() As List(Of String)
@@ -195,7 +195,7 @@ Public Class HauptformTests
     <Fact>
     Sub Datenbankfehler_werden_gemeldet_und_die_Synchronisation_laeuft_weiter()
         Form.btn_Start.PerformClick()
-        Ausfuehren(Schankanlage, "INSERT INTO Schankanlage (Datum, PLU, SchankanlagenPLU, Menge, BedienerName, BedienerNummer, verarbeitet, kredit) VALUES (?, '101', 1001, 2, 'Anna', 1, FALSE, TRUE)", Now.ToString())
+        Kredit(2, DBNull.Value)
         Form.SendKreditBit = True
         Takt(Form)
         Assert.Contains("Kredit nicht gelesen", Liste())
