@@ -430,7 +430,7 @@ Public Class frm_Hauptform
                     End Select
 
                     Dim Gefunden As Boolean = False
-                    Dim Artikelbezeichnung As String = ""
+                    Dim Artikelnummern As String = ""
                     For i = 1 To mdl_Datenbank.MaxArtikelAnzahlLoaded - 1
                         ' An article may list several dispenser numbers separated by commas, e.g.
                         ' "12, 18". One incoming number can match several articles. Each match is
@@ -443,7 +443,7 @@ Public Class frm_Hauptform
                                 If CInt(Teilarray(P)) = Empfang_Artikelnummer Then
                                     'Datensatz in die Listbox schreiben
                                     ListBox_Status.Items.Add("D: " & Now.ToString("HH:mm:ss") & " B" & Empfang_Bediener.ToString("00") & " T" & Empfang_Tischnummer.ToString("000") & " M" & Empfang_Menge.ToString("000") & " A" & Empfang_Artikelnummer.ToString("0000") & " > " & mdl_Datenbank.Artikelliste(i).Artikelnummer & " " & mdl_Datenbank.Artikelliste(i).Artikelbezeichnung)
-                                    Artikelbezeichnung = Artikelbezeichnung & mdl_Datenbank.Artikelliste(i).Artikelnummer & " "
+                                    Artikelnummern = Artikelnummern & mdl_Datenbank.Artikelliste(i).Artikelnummer & " "
                                     Gefunden = True
                                 End If
                             End If
@@ -465,7 +465,7 @@ Public Class frm_Hauptform
                             Dim sqlString As String = "INSERT INTO Schankanlage (Datum,PLU,SchankanlagenPLU,Menge,Tisch,BedienerName,BedienerNummer,verarbeitet,kredit,ReserveBool) values (?,?,?,?,?,?,?,False,False,False);"
                             Dim myCommand As New OleDbCommand(sqlString, myConnect)
                             myCommand.Parameters.AddWithValue("@Datum", Now.ToString())
-                            myCommand.Parameters.AddWithValue("@PLU", Artikelbezeichnung)
+                            myCommand.Parameters.AddWithValue("@PLU", Artikelnummern)
                             myCommand.Parameters.AddWithValue("@SchankanlagenPLU", Empfang_Artikelnummer)
                             myCommand.Parameters.AddWithValue("@Menge", Empfang_Menge)
                             myCommand.Parameters.AddWithValue("@Tisch", Empfang_Tischnummer)
