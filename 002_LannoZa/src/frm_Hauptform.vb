@@ -14,10 +14,6 @@ Public Class frm_Hauptform
         Close()
     End Sub
 
-    Private Sub btn_beenden_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_beenden.Click
-        Me.Close()
-    End Sub
-
     Private Sub frm_Hauptform_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         LadeSettings()
         ' A clock set before this year would print an earlier year, so the floor year is shown
