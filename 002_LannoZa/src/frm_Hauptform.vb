@@ -357,7 +357,7 @@ myGotoAusstieg:
         Dim myBatteryStatus As New SYSTEM_POWER_STATUS_EX
         BatterieStand = 100
         ' BatterieStand stays 100 when the power status call does not return 1.
-        If Convert.ToInt32(GetSystemPowerStatusEx(myBatteryStatus, False)) = 1 Then
+        If GetSystemPowerStatusEx(myBatteryStatus, False) = 1 Then
             BatterieStand = myBatteryStatus.BatteryLifePercent
         End If
         lbl_GeraeteID.Text = "GeräteID: " & ProgrammSettings.GeraeteID & vbNewLine & _
