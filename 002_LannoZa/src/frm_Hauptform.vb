@@ -91,7 +91,6 @@ Public Class frm_Hauptform
         ' Each focus starts a fresh, visible entry and undoes the mask set after a login attempt.
         TextBox_Benutzerkennung.PasswordChar = ""
         TextBox_Benutzerkennung.Text = ""
-        Dim newBounds As Rectangle = InputPanel1.Bounds
         ' The soft keyboard is on only while this box has focus, and LostFocus turns it off.
         InputPanel1.Enabled = True
     End Sub
