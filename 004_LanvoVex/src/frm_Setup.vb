@@ -109,7 +109,7 @@ Public Class frm_Setup
     PruefeBatteriestand
   End Sub
 
-  Private Sub PictureBox1_Click(sender As Object, e As System.EventArgs) Handles PictureBox_Keyboard.Click
+  Private Sub PictureBox_Keyboard_Click(sender As Object, e As System.EventArgs) Handles PictureBox_Keyboard.Click
     ZeigeOnScreenTastatur()
   End Sub
 

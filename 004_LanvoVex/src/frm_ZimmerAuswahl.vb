@@ -14,7 +14,7 @@ Public Class frm_ZimmerAuswahl
     ''' <summary>
     ''' Schließt die Frm_Zimmerauswahl.
     ''' </summary>
-    Private Sub btn_Abbruch_Click_1(sender As System.Object, e As EventArgs) Handles btn_Abbruch.Click
+    Private Sub btn_Abbruch_Click(sender As System.Object, e As EventArgs) Handles btn_Abbruch.Click
         ' An empty string tells the caller that no room was chosen.
         ZimmerNummerEingabe = ""
         Me.Close()

@@ -114,7 +114,7 @@ Partial Class frm_buchen
         Me.btn_Ebene2 = New System.Windows.Forms.Button()
         Me.btn_Ebene3 = New System.Windows.Forms.Button()
         Me.btn_Ebene4 = New System.Windows.Forms.Button()
-        Me.btn_xx = New System.Windows.Forms.Button()
+        Me.btn_zurueck = New System.Windows.Forms.Button()
         Me.btn_Artikelliste = New System.Windows.Forms.Button()
         Me.btn_Sitzplatz = New System.Windows.Forms.Button()
         Me.btn_tischsplitten = New System.Windows.Forms.Button()
@@ -1099,13 +1099,13 @@ Partial Class frm_buchen
         Me.btn_Ebene4.Size = New System.Drawing.Size(142, 80)
         Me.btn_Ebene4.Text = "Ebene 4"
         '
-        'btn_xx
+        'btn_zurueck
         '
-        Me.btn_xx.Font = New System.Drawing.Font("Tahoma", 12!)
-        Me.btn_xx.Location = New System.Drawing.Point(452, 238)
-        Me.btn_xx.Name = "btn_xx"
-        Me.btn_xx.Size = New System.Drawing.Size(142, 80)
-        Me.btn_xx.Text = "zurück"
+        Me.btn_zurueck.Font = New System.Drawing.Font("Tahoma", 12!)
+        Me.btn_zurueck.Location = New System.Drawing.Point(452, 238)
+        Me.btn_zurueck.Name = "btn_zurueck"
+        Me.btn_zurueck.Size = New System.Drawing.Size(142, 80)
+        Me.btn_zurueck.Text = "zurück"
         '
         'btn_Artikelliste
         '
@@ -1210,7 +1210,7 @@ Partial Class frm_buchen
         Me.Controls.Add(Me.btn_Ebene2)
         Me.Controls.Add(Me.btn_Ebene3)
         Me.Controls.Add(Me.btn_Ebene4)
-        Me.Controls.Add(Me.btn_xx)
+        Me.Controls.Add(Me.btn_zurueck)
         Me.Controls.Add(Me.btn_Artikelliste)
         Me.Controls.Add(Me.btn_Sitzplatz)
         Me.Controls.Add(Me.btn_tischsplitten)
@@ -1276,7 +1276,7 @@ Partial Class frm_buchen
     Friend WithEvents btn_fertig As System.Windows.Forms.Button
     Friend WithEvents btn_Ebene2 As System.Windows.Forms.Button
     Friend WithEvents btn_Artikelliste As Button
-    Friend WithEvents btn_xx As Button
+    Friend WithEvents btn_zurueck As Button
     Friend WithEvents ListBox_Artikel As ListBox
     Friend WithEvents Panel_Barcode As Panel
     Friend WithEvents PictureBox2 As PictureBox

@@ -4,7 +4,7 @@ Partial Public Class frm_buchen
 
 #Region "Form Events"
 
-    Private Sub btn_verlassen_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_abbrechen.Click
+    Private Sub btn_abbrechen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_abbrechen.Click
         Dim ergebnis As String
         Me.Refresh()
         Cursor.Current = Cursors.WaitCursor

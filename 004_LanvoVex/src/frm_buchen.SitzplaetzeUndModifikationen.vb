@@ -42,7 +42,7 @@ Partial Public Class frm_buchen
 
     End Sub
 
-    Private Sub btn_PlatzAbbrechen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_AlleZeigen.Click
+    Private Sub btn_AlleZeigen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_AlleZeigen.Click
         Panel_Sitzplatz.Visible = False
         ' Seat 0 together with AlleUnterTischeZeigen = True lists every seat of the table.
         Tischteilungsflag = 0

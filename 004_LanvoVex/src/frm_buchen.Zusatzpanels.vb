@@ -112,7 +112,7 @@ Partial Public Class frm_buchen
         lbl_AenderungsTitel.Text = TischArtikelListe(AktiveBuchungsID).Bezeichnung & " " & Modifikator_Vorwahl
     End Sub
 
-    Private Sub btn_extra_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Preisaenderung.Click
+    Private Sub btn_Preisaenderung_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Preisaenderung.Click
         ZeigePreisAenderung()
     End Sub
 
@@ -434,7 +434,7 @@ Partial Public Class frm_buchen
         textbox_Barcode.Focus()
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_xx.Click
+    Private Sub btn_zurueck_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_zurueck.Click
         If ProgrammSettings.AlternativeNavigation = True Then
             ' This goes back one navigation level and clears the page stored for it. At the root
             ' the stack is rebuilt with page 1.

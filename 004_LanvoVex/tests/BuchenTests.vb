@@ -129,7 +129,7 @@ Public Class BuchenTests
                         b.btn_preisok.PerformClick()
                         b.btn_Ebene4.PerformClick()
                         seiten.Add(b.btn1.Text)
-                        b.btn_xx.PerformClick()
+                        b.btn_zurueck.PerformClick()
                         seiten.Add(b.btn1.Text)
                         Taste(b, "Fertig")
                     End Sub)
