@@ -386,8 +386,8 @@ Partial Public Class frm_buchen
     End Sub
 
     Public Sub ZeigeSplittListbox()
-        Dim UnSplittString As String
-        Dim FolgeArtikelString As String
+        Dim Statuscode As String
+        Dim Unterteiler As String
         Dim ArtikelString As String
         Dim PreisString As String
         Dim Buchungssumme As Double
@@ -427,14 +427,14 @@ Partial Public Class frm_buchen
 
                 ' A "!" marks rows whose quantity differs from the quantity already booked.
                 If TischArtikelListe(ArtikelDatenSatz).Menge <> TischArtikelListe(ArtikelDatenSatz).MengeSchonGebucht Then
-                    UnSplittString = "!"
+                    Statuscode = "!"
                 Else
-                    UnSplittString = ""
+                    Statuscode = ""
                 End If
                 If TischArtikelListe(ArtikelDatenSatz).Untertisch <> 0 Then
-                    FolgeArtikelString = "#" & TischArtikelListe(ArtikelDatenSatz).Untertisch.ToString & " "
+                    Unterteiler = "#" & TischArtikelListe(ArtikelDatenSatz).Untertisch.ToString & " "
                 Else
-                    FolgeArtikelString = ""
+                    Unterteiler = ""
                 End If
                 ' The quantity is right-aligned in two characters: 3 gives " 3 ", 12 gives "12 ".
                 Anzahlressource = " " & TischArtikelListe(ArtikelDatenSatz).Menge.ToString
@@ -448,7 +448,7 @@ Partial Public Class frm_buchen
 
                 ' Text is padded and cut to a 20-character column so prices line up; child rows
                 ' use 19 characters after a 3-space indent.
-                ArtikelString = Strings.Left(FolgeArtikelString & UnSplittString & TischArtikelListe(ArtikelDatenSatz).Bezeichnung & Strings.Space(20), 20) & " "
+                ArtikelString = Strings.Left(Unterteiler & Statuscode & TischArtikelListe(ArtikelDatenSatz).Bezeichnung & Strings.Space(20), 20) & " "
                 ' The price is right-aligned in 6 characters, for example "12.50" becomes "
                 ' 12.50".
                 PreisString = Strings.FormatNumber(TischArtikelListe(ArtikelDatenSatz).Preis, 2).PadLeft(6)
@@ -471,9 +471,9 @@ Partial Public Class frm_buchen
                                 Buchungssumme_Anzahl = Buchungssumme_Anzahl + (TischArtikelListe(FolgeArtikelIndex).Menge)
 
                                 If TischArtikelListe(FolgeArtikelIndex).Menge <> TischArtikelListe(FolgeArtikelIndex).MengeSchonGebucht Then
-                                    UnSplittString = "!"
+                                    Statuscode = "!"
                                 Else
-                                    UnSplittString = ""
+                                    Statuscode = ""
                                 End If
 
                                 Anzahlressource = " " & TischArtikelListe(FolgeArtikelIndex).Menge.ToString
@@ -482,7 +482,7 @@ Partial Public Class frm_buchen
                                     Anzahlressource = "## "
                                 End If
 
-                                ArtikelString = Strings.Left(FolgeArtikelString & UnSplittString & TischArtikelListe(FolgeArtikelIndex).Bezeichnung & Strings.Space(19), 19) & " "
+                                ArtikelString = Strings.Left(Unterteiler & Statuscode & TischArtikelListe(FolgeArtikelIndex).Bezeichnung & Strings.Space(19), 19) & " "
                                 PreisString = Strings.FormatNumber(TischArtikelListe(FolgeArtikelIndex).Preis, 2).PadLeft(6)
                                 ListBox_Splitt.Items.Add("   " & Anzahlressource & ArtikelString & PreisString)
                                 BuchungsID(ZeilenAdresse) = TischArtikelListe(FolgeArtikelIndex).InterneID

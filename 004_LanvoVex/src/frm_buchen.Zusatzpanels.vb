@@ -8,7 +8,7 @@ Partial Public Class frm_buchen
     Private Sub ListBox_Splitt_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox_Splitt.SelectedIndexChanged
         Dim aktItem As Integer
         Dim aktiverStuhl As Integer
-        Dim aktArtikel As Double
+        Dim aktMenge As Double
         ' The total is hidden on every seat selection. button_SummeZeigen toggles it back on.
         lbl_Summe.Visible = False
         ' Prefixing "0" turns an empty seat box into seat 0. "3" becomes "03", which is 3.
@@ -24,16 +24,16 @@ Partial Public Class frm_buchen
             Exit Sub
         End If
         If TischArtikelListe(aktItem).Menge > 0 And TischArtikelListe(aktItem).Menge < 1 Then
-            aktArtikel = TischArtikelListe(aktItem).Menge
+            aktMenge = TischArtikelListe(aktItem).Menge
         Else
-            aktArtikel = 1
+            aktMenge = 1
         End If
         ' Fractional quantities below 1 move whole; otherwise one unit moves per click. If that is
         ' less than the row's quantity, the row is split into a new slot; otherwise the whole row
         ' changes seat. For example, Menge 3 leaves 2 on the old row and adds a row of 1 for the
         ' seat. Menge 2.5 leaves 1.5 on the old row. Menge 1 or 0.5 moves the row itself.
-        If aktArtikel <> TischArtikelListe(aktItem).Menge Then
-            TischArtikelListe(aktItem).Menge = TischArtikelListe(aktItem).Menge - aktArtikel
+        If aktMenge <> TischArtikelListe(aktItem).Menge Then
+            TischArtikelListe(aktItem).Menge = TischArtikelListe(aktItem).Menge - aktMenge
             TischArtikelListe(aktItem).MengeSchonGebucht = TischArtikelListe(aktItem).Menge
             ' Rows whose InterneSubID points to this row are its attached items. They keep the
             ' seat of the remaining original row.
@@ -52,8 +52,8 @@ Partial Public Class frm_buchen
             TischArtikelListe(MaxArtikelAufTischLoaded + 1).Einkaufspreis = TischArtikelListe(aktItem).Einkaufspreis
             TischArtikelListe(MaxArtikelAufTischLoaded + 1).Normalpreis = TischArtikelListe(aktItem).Normalpreis
             TischArtikelListe(MaxArtikelAufTischLoaded + 1).Normalsteuer = TischArtikelListe(aktItem).Normalsteuer
-            TischArtikelListe(MaxArtikelAufTischLoaded + 1).Menge = aktArtikel
-            TischArtikelListe(MaxArtikelAufTischLoaded + 1).MengeSchonGebucht = aktArtikel
+            TischArtikelListe(MaxArtikelAufTischLoaded + 1).Menge = aktMenge
+            TischArtikelListe(MaxArtikelAufTischLoaded + 1).MengeSchonGebucht = aktMenge
             ' A new row's InterneID equals its own slot index. InterneSubID -1 marks it as having
             ' no parent, so it does not take the modifiers of the original row.
             TischArtikelListe(MaxArtikelAufTischLoaded + 1).InterneID = MaxArtikelAufTischLoaded + 1
@@ -467,19 +467,19 @@ Partial Public Class frm_buchen
 
     Private Sub btn_tischsplitten_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_tischsplitten.Click
         Dim intCountSplitt As Integer
-        Dim intMinMenge As Boolean
+        Dim blnMinMenge As Boolean
         Panel_Sitzplatz.Visible = False
         ListBox_Artikel.Visible = False
-        intMinMenge = False
+        blnMinMenge = False
         ' Every loaded slot is checked; the split view opens only if one of them has a non-zero
         ' quantity.
         For intCountSplitt = 1 To MaxArtikelAufTischLoaded
             If TischArtikelListe(intCountSplitt).Menge <> 0 Then
-                intMinMenge = True
+                blnMinMenge = True
                 Exit For
             End If
         Next
-        If intMinMenge = True Then ShowTischSplitt()
+        If blnMinMenge = True Then ShowTischSplitt()
 
     End Sub
 
