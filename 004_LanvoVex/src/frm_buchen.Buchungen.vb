@@ -29,7 +29,7 @@ Partial Public Class frm_buchen
             ' itself stays in the array.
             If (TischArtikelListe(AktiveBuchungsID).Menge = 0) Then
                 Dim I As Integer
-                For I = 1 To 1000
+                For I = 1 To MaxArtikelAufTischEver
                     If TischArtikelListe(I).InterneSubID = TischArtikelListe(AktiveBuchungsID).InterneID Then
                         TischArtikelListe(I).Menge = 0
                     End If
@@ -67,7 +67,7 @@ Partial Public Class frm_buchen
         ' GlobalGesamtSumme covers every subtable, while Gesamtsumme below covers only the rows
         ' shown.
         GlobalGesamtSumme = 0
-        For TempIndex = 1 To 1000
+        For TempIndex = 1 To MaxArtikelAufTischEver
             If TischArtikelListe(TempIndex).Artikelnummer <> "" Then
                 MaxArtikelEintraege += 1
                 GlobalGesamtSumme += TischArtikelListe(TempIndex).Menge * TischArtikelListe(TempIndex).Preis

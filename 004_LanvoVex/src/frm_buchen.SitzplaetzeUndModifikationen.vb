@@ -405,14 +405,14 @@ Partial Public Class frm_buchen
 
         ' AngezeigtTemp must be cleared on every refresh, or rows listed last time would be
         ' skipped; TischArtikelListe needs at least 1001 elements.
-        For ArtIndex = 1 To 1000
+        For ArtIndex = 1 To MaxArtikelAufTischEver
             TischArtikelListe(ArtIndex).AngezeigtTemp = False
         Next
 
         IDnummer = 0
         ListBox_Splitt.Items.Clear()
 
-        For ArtikelDatenSatz = 1 To 1000
+        For ArtikelDatenSatz = 1 To MaxArtikelAufTischEver
 
             ' Only rows on the current seat that are not yet listed are taken; rows with Menge
             ' exactly -0.0012 are left out, and the Double comparison is exact.
@@ -463,7 +463,7 @@ Partial Public Class frm_buchen
                 ' Child rows (InterneSubID equal to this row's InterneID) on the same seat are
                 ' listed indented right under their parent and marked shown, so the outer loop
                 ' never lists them twice.
-                For FolgeArtikelIndex = 1 To 1000
+                For FolgeArtikelIndex = 1 To MaxArtikelAufTischEver
                     If TischArtikelListe(FolgeArtikelIndex).AngezeigtTemp = False And TischArtikelListe(FolgeArtikelIndex).Menge <> 0.0 Then
                         If TischArtikelListe(ArtikelDatenSatz).InterneID = TischArtikelListe(FolgeArtikelIndex).InterneSubID Then
                             If TischArtikelListe(ArtikelDatenSatz).Untertisch = TischArtikelListe(FolgeArtikelIndex).Untertisch Then

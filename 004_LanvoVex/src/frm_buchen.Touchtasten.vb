@@ -228,7 +228,7 @@ Partial Public Class frm_buchen
 
                         ' Sets Untertisch to 0 for booking entries 1 to 1000 and resets the
                         ' selected seat (Tischteilungsflag) to 0.
-                        For macher As Integer = 1 To 1000
+                        For macher As Integer = 1 To MaxArtikelAufTischEver
                             TischArtikelListe(macher).Untertisch = 0
                             Tischteilungsflag = 0
                         Next

@@ -76,7 +76,7 @@ Partial Public Class frm_buchen
             ' attached items to the same seat.
             TischArtikelListe(aktItem).InterneSubID = -1
             ' This scans a fixed 1000 slots regardless of how many rows are loaded.
-            For intCount As Integer = 1 To 1000
+            For intCount As Integer = 1 To MaxArtikelAufTischEver
                 If TischArtikelListe(intCount).InterneSubID = TischArtikelListe(aktItem).InterneID Then
                     TischArtikelListe(intCount).Untertisch = TischArtikelListe(aktItem).Untertisch
                 End If

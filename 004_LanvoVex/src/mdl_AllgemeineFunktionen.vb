@@ -686,7 +686,7 @@ NochmalCOMVersuch:
             Return Empfangsdaten.Fehlermeldung
         End If
 
-        ReDim TischArtikelListe(1000)
+        ReDim TischArtikelListe(MaxArtikelAufTischEver)
 
         Dim Zeile As Integer
         Dim LetzterArtikel As Integer

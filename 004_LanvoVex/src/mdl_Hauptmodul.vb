@@ -184,7 +184,7 @@ Module mdl_Hauptmodul
     Public Empfangsdaten As PDAEmpfangsdaten
     Public PDABediener As Bediener
     Public Tischliste(2000) As Tisch
-    Public TischArtikelListe(1000) As TischArtikel
+    Public TischArtikelListe(MaxArtikelAufTischEver) As TischArtikel
     Public TischplanElemente(200) As TischplanElement
     Public PDAEbenen(201) As TouchEbene
     Public MenueEbenen(4) As Integer
