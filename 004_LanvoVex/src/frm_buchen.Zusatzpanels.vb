@@ -554,12 +554,10 @@ Partial Public Class frm_buchen
         Dim memBild As MemoryStream
         Dim BildSenden As String
         Dim bildName As String
-        Dim bmp2 As Bitmap
         Me.Enabled = False
         Cursor.Current = Cursors.WaitCursor
         Me.Refresh()
-        bmp2 = PictureBox_Handschriftlich.Image
-        bmp = bmp2
+        bmp = PictureBox_Handschriftlich.Image
         memBild = New System.IO.MemoryStream
         bmp.Save(memBild, System.Drawing.Imaging.ImageFormat.Jpeg)
         ByteBild = memBild.ToArray()
