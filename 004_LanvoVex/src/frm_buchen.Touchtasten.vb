@@ -1,6 +1,3 @@
-Imports System.Math
-
-
 Partial Public Class frm_buchen
     Inherits System.Windows.Forms.Form
 
