@@ -198,12 +198,10 @@ Public Class frm_hauptform
     ''' </summary>
     Public Sub warte(Sekunden As Double)
         Dim sekstart As Double
-        Dim dauer As Double
         Dim sekbetrag As Double
 
         sekbetrag = Sekunden / 100000
-        dauer = DateTime.Now.ToOADate
-        sekstart = dauer
+        sekstart = DateTime.Now.ToOADate
         While (DateTime.Now.ToOADate < sekstart + sekbetrag)
             Application.DoEvents()
         End While
