@@ -993,8 +993,8 @@ Public Class frm_hauptform
             output = New System.IO.FileStream(Filename, System.IO.FileMode.Create, System.IO.FileAccess.Write)
 
             'Serializieren und Speichern des Array
-            Dim binardeFormat As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter()
-            binardeFormat.Serialize(output, arr)
+            Dim binaryFormat As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter()
+            binaryFormat.Serialize(output, arr)
             ArraySave = True
 
         Catch e As System.Exception
