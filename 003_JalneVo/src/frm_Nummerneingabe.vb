@@ -1,14 +1,9 @@
 Public Class frm_Nummerneingabe
-    Private Sub btn_beenden_Click_1(sender As Object, e As EventArgs) Handles btn_beenden.Click
+    Private Sub btn_beenden_Click(sender As Object, e As EventArgs) Handles btn_beenden.Click
         ' The label text is returned unchanged; confirming with nothing typed also returns "", the
         ' same value as a cancel.
         NummernEingabe_RueckgabeString = lbl_Summe.Text
         Me.Close()
-    End Sub
-
-    Private Sub btn_beenden_Click(sender As Object, e As EventArgs)
-
-
     End Sub
 
     Private Sub frm_Nummerneingabe_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -52,9 +47,6 @@ Public Class frm_Nummerneingabe
 
     End Sub
 
-    Private Sub btn_DEL_Click(sender As Object, e As EventArgs)
-    End Sub
-
     Private Sub btn_Abbruch_Click(sender As Object, e As EventArgs) Handles btn_Abbruch.Click
         ' An empty string tells the caller the input was cancelled.
         NummernEingabe_RueckgabeString = ""
@@ -68,7 +60,7 @@ Public Class frm_Nummerneingabe
         lbl_Summe.Text += CType(sender, Control).Tag
     End Sub
 
-    Private Sub btn_DEL_Click_1(sender As Object, e As EventArgs) Handles btn_DEL.Click
+    Private Sub btn_DEL_Click(sender As Object, e As EventArgs) Handles btn_DEL.Click
         lbl_Summe.Text = ""
     End Sub
 

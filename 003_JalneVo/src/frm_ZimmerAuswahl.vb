@@ -9,7 +9,7 @@ Public Class frm_ZimmerAuswahl
 
     End Sub
 
-    Private Sub btn_Abbruch_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Abbruch.Click
+    Private Sub btn_Abbruch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Abbruch.Click
 
 
         ' Clears any booking number stored by an earlier selection in this dialog, so leaving

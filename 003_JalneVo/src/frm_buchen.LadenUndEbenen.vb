@@ -1,7 +1,7 @@
 Partial Public Class frm_buchen
     Inherits System.Windows.Forms.Form
 
-    Private Sub btn_verlassen_Click_1(sender As Object, e As EventArgs) Handles btn_abbrechen.Click
+    Private Sub btn_abbrechen_Click(sender As Object, e As EventArgs) Handles btn_abbrechen.Click
 
         Dim Fehlertext As String
 

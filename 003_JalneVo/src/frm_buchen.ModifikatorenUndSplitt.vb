@@ -73,7 +73,7 @@ Partial Public Class frm_buchen
 
     End Sub
 
-    Private Sub btn_PlatzAbbrechen_Click(sender As System.Object, e As System.EventArgs) Handles btn_AlleZeigen.Click
+    Private Sub btn_AlleZeigen_Click(sender As System.Object, e As System.EventArgs) Handles btn_AlleZeigen.Click
 
         Panel_Sitzplatz.Visible = False
         Tischteilungsflag = 0

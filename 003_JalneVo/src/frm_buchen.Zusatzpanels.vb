@@ -116,7 +116,7 @@ Partial Public Class frm_buchen
         End If
     End Sub
 
-    Private Sub btn_extra_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Preisaenderung.Click
+    Private Sub btn_Preisaenderung_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Preisaenderung.Click
         ZeigePreisAenderung()
     End Sub
 
