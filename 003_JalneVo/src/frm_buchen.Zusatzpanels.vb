@@ -486,16 +486,16 @@ Partial Public Class frm_buchen
     Private Sub btn_tischsplitten_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_tischsplitten.Click
         Panel_Sitzplatz.Visible = False
         ListBox_Artikel.Visible = False
-        Dim beleguntschnthanden As Boolean = False
+        Dim BelegungVorhanden As Boolean = False
         ' Every table slot is checked for a non-zero quantity. The split view opens only if one is
         ' found.
         For q As Integer = 1 To MaxArtikelAufTischEver
             If Not TischArtikelListe(q).Menge = 0 Then
-                beleguntschnthanden = True
+                BelegungVorhanden = True
                 Exit For
             End If
         Next
-        If beleguntschnthanden = True Then
+        If BelegungVorhanden = True Then
             ShowTischSplitt()
         End If
         btn_focus.Focus()
