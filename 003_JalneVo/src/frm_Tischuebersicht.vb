@@ -238,8 +238,8 @@ Public Class frm_Tischuebersicht
         Dim g As Graphics = Graphics.FromImage(PictureBox1.Image)
         g.Clear(Color.White)
 
-        Dim roit As Brush
-        roit = New SolidBrush(Color.Red)
+        Dim Rot As Brush
+        Rot = New SolidBrush(Color.Red)
         Dim Black As Brush
         Black = New SolidBrush(Color.Black)
         Dim pe As Pen = New Pen(Color.Black)
@@ -367,7 +367,7 @@ Public Class frm_Tischuebersicht
             End If
         Next i
         g.Dispose()
-        roit.Dispose()
+        Rot.Dispose()
         Black.Dispose()
         pe.Dispose()
         Schrift.Dispose()
@@ -411,9 +411,9 @@ Public Class frm_Tischuebersicht
 
         ' In restaurant mode the button captions show a "T " prefix before the number; retail mode
         ' shows the bare number.
-        Dim hochkommazeichen As String = "T "
+        Dim Tischpraefix As String = "T "
         If ProgrammSettings.Handelskassenmodus Then
-            hochkommazeichen = ""
+            Tischpraefix = ""
         End If
 
         Dim i As Integer
@@ -434,8 +434,8 @@ Public Class frm_Tischuebersicht
 
 
                     If Tischnummer > 0 Then
-                        btn_oeffnen.Text = hochkommazeichen & Tischnummer.ToString & " öffnen"
-                        btn_Infobeleg.Text = hochkommazeichen & Tischnummer.ToString & " Infobeleg"
+                        btn_oeffnen.Text = Tischpraefix & Tischnummer.ToString & " öffnen"
+                        btn_Infobeleg.Text = Tischpraefix & Tischnummer.ToString & " Infobeleg"
                         btn_oeffnen.Enabled = True
                         btn_Infobeleg.Enabled = True
 
@@ -880,9 +880,9 @@ REPORT: Do
     Public Sub NummernEingabeZeigen()
         btn_focus.Focus()
 
-        Dim hochkommazeichen As String = "T "
+        Dim Tischpraefix As String = "T "
         If ProgrammSettings.Handelskassenmodus Then
-            hochkommazeichen = ""
+            Tischpraefix = ""
         End If
 
 
@@ -904,8 +904,8 @@ REPORT: Do
 
         ' The valid range 1 to 2000 matches the table list indexes used in the list loops.
         If Tischnummer > 0 And Tischnummer < 2001 Then
-            btn_oeffnen.Text = hochkommazeichen & Tischnummer.ToString & " öffnen"
-            btn_Infobeleg.Text = hochkommazeichen & Tischnummer.ToString & " Infobeleg"
+            btn_oeffnen.Text = Tischpraefix & Tischnummer.ToString & " öffnen"
+            btn_Infobeleg.Text = Tischpraefix & Tischnummer.ToString & " Infobeleg"
             btn_oeffnen.Enabled = True
             btn_Infobeleg.Enabled = True
         Else
@@ -1050,9 +1050,9 @@ REPORT: Do
             Exit Sub
         End If
 
-            Dim hochkommazeichen As String = "T "
+            Dim Tischpraefix As String = "T "
             If ProgrammSettings.Handelskassenmodus Then
-                hochkommazeichen = ""
+                Tischpraefix = ""
             End If
 
             ' The first four characters of the row are the zero-padded table number, converted
@@ -1060,8 +1060,8 @@ REPORT: Do
             Tischnummer = Strings.Left(ListBox_Tische.Items(ListBox_Tische.SelectedIndex), 4)
 
 
-            btn_oeffnen.Text = hochkommazeichen & Tischnummer.ToString & " öffnen"
-            btn_Infobeleg.Text = hochkommazeichen & Tischnummer.ToString & " Infobeleg"
+            btn_oeffnen.Text = Tischpraefix & Tischnummer.ToString & " öffnen"
+            btn_Infobeleg.Text = Tischpraefix & Tischnummer.ToString & " Infobeleg"
             btn_oeffnen.Enabled = True
             btn_Infobeleg.Enabled = True
 
