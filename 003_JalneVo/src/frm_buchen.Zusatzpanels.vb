@@ -351,8 +351,7 @@ Partial Public Class frm_buchen
         ' The array has fileLen + 1 elements because VB array bounds name the last index. Encoding
         ' GetUpperBound(0) bytes from index 0 covers exactly the file. For example, a 3-byte file
         ' gives buff(0..3), bytes 0 to 2 are encoded, and the result is 4 characters.
-        Dim result As String = Convert.ToBase64String(buff, 0, buff.GetUpperBound(0))
-        Return result
+        Return Convert.ToBase64String(buff, 0, buff.GetUpperBound(0))
 
     End Function
 
