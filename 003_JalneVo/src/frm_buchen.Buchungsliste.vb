@@ -34,7 +34,7 @@ Partial Public Class frm_buchen
         ' When the quantity reaches 0, all entries nested under this one are zeroed too. Sub-lines
         ' with quantity 0 are not listed.
         If TischArtikelListe(AktiveBuchungsID).Menge = 0 Then
-            For index = 1 To 1000
+            For index = 1 To MaxArtikelAufTischEver
                 If TischArtikelListe(index).InterneSubID = TischArtikelListe(AktiveBuchungsID).InterneID Then
                     TischArtikelListe(index).Menge = 0
                 End If
@@ -73,7 +73,7 @@ Partial Public Class frm_buchen
         GlobalGesamtSumme = 0
         ' GlobalGesamtSumme covers all sub-tables. GlobalUnterTischGesamtSumme covers only what is
         ' listed.
-        For index = 1 To 1000
+        For index = 1 To MaxArtikelAufTischEver
             If TischArtikelListe(index).Artikelnummer <> "" Then
                 MaxArtikelEintraege += 1
                 GlobalGesamtSumme += TischArtikelListe(index).Menge * TischArtikelListe(index).Preis

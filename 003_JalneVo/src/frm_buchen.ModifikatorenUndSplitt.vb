@@ -411,13 +411,13 @@ Partial Public Class frm_buchen
 
         ' AngezeigtTemp keeps a booking from being listed twice, once as a parent and again as a
         ' follow item. The fixed bound means TischArtikelListe must reach index 1000.
-        For i = 1 To 1000
+        For i = 1 To MaxArtikelAufTischEver
             TischArtikelListe(i).AngezeigtTemp = False
         Next i
         Zeile = 0
         ListBox_Splitt.Items.Clear()
 
-        For i = 1 To 1000
+        For i = 1 To MaxArtikelAufTischEver
 
             ' Only bookings for the source seat are listed, and rows with exactly this quantity
             ' are left out.
@@ -445,7 +445,7 @@ Partial Public Class frm_buchen
                 lidx += 1
                 TischArtikelListe(i).AngezeigtTemp = True
 
-                For ii = 1 To 1000
+                For ii = 1 To MaxArtikelAufTischEver
                     ' Follow items are bookings whose InterneSubID equals the parent's InterneID
                     ' on the same seat, and they are listed indented right under the parent. Zero
                     ' quantities are skipped, and they reuse the parent's seat marker.

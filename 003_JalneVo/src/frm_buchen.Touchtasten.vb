@@ -272,7 +272,7 @@ Partial Public Class frm_buchen
                         '*********************************************************************************
                         ' Zusammenführen Sitzplatzebenen
                         '*********************************************************************************
-                        For i As Integer = 1 To 1000
+                        For i As Integer = 1 To MaxArtikelAufTischEver
                             ' Setting Untertisch to 0 on entries 1 to 1000 merges all seats into
                             ' one list.
                             TischArtikelListe(i).Untertisch = 0

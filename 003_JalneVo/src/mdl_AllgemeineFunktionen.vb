@@ -681,7 +681,7 @@ Module mdl_AllgemeineFunktionen
             Else
                 'erfolgreich
 
-                ReDim TischArtikelListe(1000)
+                ReDim TischArtikelListe(MaxArtikelAufTischEver)
                 TischDaten = Empfangsdaten.DATA.Split(vbTab)
                 MaxArtikelAufTischLoaded = 0
                 For i = 0 To TischDaten.Length - 18
