@@ -1,11 +1,7 @@
 Public Class frm_Nummerneingabe
-    Private Sub btn_beenden_Click_1(sender As Object, e As EventArgs) Handles btn_beenden.Click
+    Private Sub btn_beenden_Click(sender As Object, e As EventArgs) Handles btn_beenden.Click
         mdl_Hauptmodul.NummernEingabe_RueckgabeString = lbl_Summe.Text
         Me.Close()
-    End Sub
-
-    Private Sub btn_beenden_Click(sender As Object, e As EventArgs)
-
     End Sub
 
     Private Sub frm_Nummerneingabe_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -46,10 +42,6 @@ Public Class frm_Nummerneingabe
     Private Sub btn_Nr0_Click(sender As Object, e As EventArgs)
 
     End Sub
-    Private Sub btn_DEL_Click(sender As Object, e As EventArgs)
-
-    End Sub
-
     Private Sub btn_Abbruch_Click(sender As Object, e As EventArgs) Handles btn_Abbruch.Click
         ' Cancel returns "", the same value as accepting with nothing typed.
         mdl_Hauptmodul.NummernEingabe_RueckgabeString = ""
@@ -64,7 +56,7 @@ Public Class frm_Nummerneingabe
         lbl_Summe.Text += CType(sender, System.Windows.Forms.Control).Tag
     End Sub
 
-    Private Sub btn_DEL_Click_1(sender As Object, e As EventArgs) Handles btn_DEL.Click
+    Private Sub btn_DEL_Click(sender As Object, e As EventArgs) Handles btn_DEL.Click
         lbl_Summe.Text = ""
     End Sub
 End Class
