@@ -269,20 +269,20 @@ NochmalCOMVersuch:
     End Sub
     Public Function ErmittlePDAFehlermeldung(ByVal Zeichenkette As String) As String
         Dim StarteIndex As Integer = 0
-        Dim Zwiebel1 As String = ""
+        Dim RestStr As String = ""
 
         StarteIndex = Zeichenkette.IndexOf("ERROR=")
         If StarteIndex > 0 Then
-            Zwiebel1 = Zeichenkette.Substring(StarteIndex + "ERROR=".Length)
-            StarteIndex = Zwiebel1.IndexOf("|")
-            Return Zwiebel1.Substring(0, StarteIndex)
+            RestStr = Zeichenkette.Substring(StarteIndex + "ERROR=".Length)
+            StarteIndex = RestStr.IndexOf("|")
+            Return RestStr.Substring(0, StarteIndex)
         Else
             Return ""
         End If
     End Function
     Public Function ErmittlePDAOK(ByVal Zeichenkette As String) As Boolean
         Dim StarteIndex As Integer = 0
-        Dim Zwiebel1 As String = ""
+        Dim RestStr As String = ""
 
         StarteIndex = Zeichenkette.IndexOf("OK")
         If StarteIndex > 0 Then
@@ -293,133 +293,133 @@ NochmalCOMVersuch:
     End Function
     Public Function ErmittlePDATable(ByVal Zeichenkette As String) As Integer
         Dim StarteIndex As Integer = 0
-        Dim Zwiebel1 As String = ""
+        Dim RestStr As String = ""
 
         StarteIndex = Zeichenkette.IndexOf("TABLE=")
         If StarteIndex > 0 Then
-            Zwiebel1 = Zeichenkette.Substring(StarteIndex + "TABLE=".Length)
-            StarteIndex = Zwiebel1.IndexOf("|")
-            Return CInt(Zwiebel1.Substring(0, StarteIndex))
+            RestStr = Zeichenkette.Substring(StarteIndex + "TABLE=".Length)
+            StarteIndex = RestStr.IndexOf("|")
+            Return CInt(RestStr.Substring(0, StarteIndex))
         Else
             Return 0
         End If
     End Function
     Public Function ErmittlePDADestinationTable(ByVal Zeichenkette As String) As Integer
         Dim StarteIndex As Integer = 0
-        Dim Zwiebel1 As String = ""
+        Dim RestStr As String = ""
 
         StarteIndex = Zeichenkette.IndexOf("DESTTABLE=")
         If StarteIndex > 0 Then
-            Zwiebel1 = Zeichenkette.Substring(StarteIndex + "DESTTABLE=".Length)
-            StarteIndex = Zwiebel1.IndexOf("|")
-            Return CInt(Zwiebel1.Substring(0, StarteIndex))
+            RestStr = Zeichenkette.Substring(StarteIndex + "DESTTABLE=".Length)
+            StarteIndex = RestStr.IndexOf("|")
+            Return CInt(RestStr.Substring(0, StarteIndex))
         Else
             Return 0
         End If
     End Function
     Public Function ErmittlePDAPrinter(ByVal Zeichenkette As String) As Integer
         Dim StarteIndex As Integer = 0
-        Dim Zwiebel1 As String = ""
+        Dim RestStr As String = ""
 
         StarteIndex = Zeichenkette.IndexOf("PRINTER=")
         If StarteIndex > 0 Then
-            Zwiebel1 = Zeichenkette.Substring(StarteIndex + "PRINTER=".Length)
-            StarteIndex = Zwiebel1.IndexOf("|")
-            Return CInt(Zwiebel1.Substring(0, StarteIndex))
+            RestStr = Zeichenkette.Substring(StarteIndex + "PRINTER=".Length)
+            StarteIndex = RestStr.IndexOf("|")
+            Return CInt(RestStr.Substring(0, StarteIndex))
         Else
             Return 0
         End If
     End Function
     Public Function ErmittlePDAUser(ByVal Zeichenkette As String) As Integer
         Dim StarteIndex As Integer = 0
-        Dim Zwiebel1 As String = ""
+        Dim RestStr As String = ""
 
         StarteIndex = Zeichenkette.IndexOf("USER=")
         If StarteIndex > 0 Then
-            Zwiebel1 = Zeichenkette.Substring(StarteIndex + "USER=".Length)
-            StarteIndex = Zwiebel1.IndexOf("|")
-            Return CInt(Zwiebel1.Substring(0, StarteIndex))
+            RestStr = Zeichenkette.Substring(StarteIndex + "USER=".Length)
+            StarteIndex = RestStr.IndexOf("|")
+            Return CInt(RestStr.Substring(0, StarteIndex))
         Else
             Return 0
         End If
     End Function
     Public Function ErmittlePDAUsername(ByVal Zeichenkette As String) As String
         Dim StarteIndex As Integer = 0
-        Dim Zwiebel1 As String = ""
+        Dim RestStr As String = ""
 
         StarteIndex = Zeichenkette.IndexOf("USERNAME=")
         If StarteIndex > 0 Then
-            Zwiebel1 = Zeichenkette.Substring(StarteIndex + "USERNAME=".Length)
-            StarteIndex = Zwiebel1.IndexOf("|")
-            Return Zwiebel1.Substring(0, StarteIndex)
+            RestStr = Zeichenkette.Substring(StarteIndex + "USERNAME=".Length)
+            StarteIndex = RestStr.IndexOf("|")
+            Return RestStr.Substring(0, StarteIndex)
         Else
             Return ""
         End If
     End Function
     Public Function ErmittlePDACommand(ByVal Zeichenkette As String) As String
         Dim StarteIndex As Integer = 0
-        Dim Zwiebel1 As String = ""
+        Dim RestStr As String = ""
 
         StarteIndex = Zeichenkette.IndexOf("CMD_")
         If StarteIndex > 0 Then
-            Zwiebel1 = Zeichenkette.Substring(StarteIndex + "CMD_".Length)
-            StarteIndex = Zwiebel1.IndexOf("|")
-            Return Zwiebel1.Substring(0, StarteIndex)
+            RestStr = Zeichenkette.Substring(StarteIndex + "CMD_".Length)
+            StarteIndex = RestStr.IndexOf("|")
+            Return RestStr.Substring(0, StarteIndex)
         Else
             Return ""
         End If
     End Function
     Public Function ErmittlePDAValue(ByVal Zeichenkette As String) As String
         Dim StarteIndex As Integer = 0
-        Dim Zwiebel1 As String = ""
+        Dim RestStr As String = ""
 
         StarteIndex = Zeichenkette.IndexOf("VALUE=")
         If StarteIndex > 0 Then
-            Zwiebel1 = Zeichenkette.Substring(StarteIndex + "VALUE=".Length)
-            StarteIndex = Zwiebel1.IndexOf("|")
-            Return Zwiebel1.Substring(0, StarteIndex)
+            RestStr = Zeichenkette.Substring(StarteIndex + "VALUE=".Length)
+            StarteIndex = RestStr.IndexOf("|")
+            Return RestStr.Substring(0, StarteIndex)
         Else
             Return ""
         End If
     End Function
     Public Function ErmittlePDAPaymentMehtode(ByVal Zeichenkette As String) As Integer
         Dim StarteIndex As Integer = 0
-        Dim Zwiebel1 As String = ""
+        Dim RestStr As String = ""
 
         StarteIndex = Zeichenkette.IndexOf("PAYMENT_METHODE=")
         If StarteIndex > 0 Then
-            Zwiebel1 = Zeichenkette.Substring(StarteIndex + "PAYMENT_METHODE=".Length)
-            StarteIndex = Zwiebel1.IndexOf("|")
-            Return Zwiebel1.Substring(0, StarteIndex)
+            RestStr = Zeichenkette.Substring(StarteIndex + "PAYMENT_METHODE=".Length)
+            StarteIndex = RestStr.IndexOf("|")
+            Return RestStr.Substring(0, StarteIndex)
         Else
             Return 0
         End If
     End Function
     Public Function ErmittlePDAID(ByVal Zeichenkette As String) As String
         Dim StarteIndex As Integer = 0
-        Dim Zwiebel1 As String = ""
+        Dim RestStr As String = ""
 
         StarteIndex = Zeichenkette.IndexOf("DEVICEID=")
         If StarteIndex > 0 Then
-            Zwiebel1 = Zeichenkette.Substring(StarteIndex + "DEVICEID=".Length)
-            StarteIndex = Zwiebel1.IndexOf("|")
-            Return Zwiebel1.Substring(0, StarteIndex)
+            RestStr = Zeichenkette.Substring(StarteIndex + "DEVICEID=".Length)
+            StarteIndex = RestStr.IndexOf("|")
+            Return RestStr.Substring(0, StarteIndex)
         Else
             Return ""
         End If
     End Function
     Public Function ErmittlePDAData(ByVal Zeichenkette As String) As String
         Dim StarteIndex As Integer = 0
-        Dim Zwiebel1 As String = ""
+        Dim RestStr As String = ""
 
         StarteIndex = Zeichenkette.IndexOf("DATA=")
         If StarteIndex > 0 Then
-            Zwiebel1 = Zeichenkette.Substring(StarteIndex + "DATA=".Length)
-            StarteIndex = Zwiebel1.IndexOf("|#")
+            RestStr = Zeichenkette.Substring(StarteIndex + "DATA=".Length)
+            StarteIndex = RestStr.IndexOf("|#")
             If StarteIndex < 0 Then
                 Return "" ''|# ist die Abschlußkappung
             Else
-                Return Zwiebel1.Substring(0, StarteIndex)
+                Return RestStr.Substring(0, StarteIndex)
             End If
         Else
             Return ""
