@@ -9,10 +9,10 @@ Partial Public Class frm_buchen
 
     Private Sub btn_Speichern_Click(sender As Object, e As EventArgs) Handles btn_Speichern.Click
 
-        Dim tcb As Byte()
+        Dim ByteBild As Byte()
         Dim Antwort As String
         Dim myImage As Bitmap
-        Dim aspin As MemoryStream = New MemoryStream
+        Dim memBild As MemoryStream = New MemoryStream
         Dim base64str As String
 
         ' Locking the form stops a second tap from sending the note again while the synchronous
@@ -22,11 +22,11 @@ Partial Public Class frm_buchen
         Me.Refresh
 
         myImage = PictureBox_Handschriftlich.Image
-        myImage.Save(aspin, Imaging.ImageFormat.Jpeg)
-        tcb = aspin.ToArray()
+        myImage.Save(memBild, Imaging.ImageFormat.Jpeg)
+        ByteBild = memBild.ToArray()
         ' Base64 uses only letters, digits, "+", "/" and "=", so the image bytes can never contain
         ' the "|" or "#" that frame the message.
-        base64str = Convert.ToBase64String(tcb)
+        base64str = Convert.ToBase64String(ByteBild)
 
         ' Frame layout is "#device|CMD_PICTURE|TABLE=table|VALUE=booking id|DATA=base64|#".
         Dim Datenstring As String = "#" + ProgrammSettings.GeraeteID + "|CMD_PICTURE|TABLE=" + Tischnummer.ToString() + "|VALUE=" + AktiveBuchungsID.ToString() + "|DATA=" + base64str + "|#"
