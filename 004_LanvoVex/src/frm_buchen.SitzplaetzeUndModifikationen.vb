@@ -393,7 +393,7 @@ Partial Public Class frm_buchen
         Dim Buchungssumme As Double
         Dim Buchungssumme_Anzahl As Double
         Dim ZeilenAdresse As Integer
-        Dim Anzahlressource As String
+        Dim Anzahl As String
         Dim ArtikelDatenSatz As Integer
         ' ReDim drops the row-to-ID mapping of the previous listing, so at most 1001 rows can be
         ' mapped.
@@ -437,12 +437,12 @@ Partial Public Class frm_buchen
                     Unterteiler = ""
                 End If
                 ' The quantity is right-aligned in two characters: 3 gives " 3 ", 12 gives "12 ".
-                Anzahlressource = " " & TischArtikelListe(ArtikelDatenSatz).Menge.ToString
-                Anzahlressource = Strings.Right(Anzahlressource, 2) & " "
+                Anzahl = " " & TischArtikelListe(ArtikelDatenSatz).Menge.ToString
+                Anzahl = Strings.Right(Anzahl, 2) & " "
 
                 ' Quantities above 99 do not fit two characters and show as "## ".
                 If TischArtikelListe(ArtikelDatenSatz).Menge > 99.0 Then
-                    Anzahlressource = "## "
+                    Anzahl = "## "
                 End If
 
 
@@ -452,7 +452,7 @@ Partial Public Class frm_buchen
                 ' The price is right-aligned in 6 characters, for example "12.50" becomes "
                 ' 12.50".
                 PreisString = Strings.FormatNumber(TischArtikelListe(ArtikelDatenSatz).Preis, 2).PadLeft(6)
-                ListBox_Splitt.Items.Add(Anzahlressource & ArtikelString & PreisString)
+                ListBox_Splitt.Items.Add(Anzahl & ArtikelString & PreisString)
                 ' BuchungsID maps each ListBox_Splitt row index, from 0, to the booking's
                 ' InterneID; the closing sum row has no entry.
                 BuchungsID(ZeilenAdresse) = TischArtikelListe(ArtikelDatenSatz).InterneID
@@ -476,15 +476,15 @@ Partial Public Class frm_buchen
                                     Statuscode = ""
                                 End If
 
-                                Anzahlressource = " " & TischArtikelListe(FolgeArtikelIndex).Menge.ToString
-                                Anzahlressource = Strings.Right(Anzahlressource, 2) & " "
+                                Anzahl = " " & TischArtikelListe(FolgeArtikelIndex).Menge.ToString
+                                Anzahl = Strings.Right(Anzahl, 2) & " "
                                 If TischArtikelListe(FolgeArtikelIndex).Menge > 99.0 Then
-                                    Anzahlressource = "## "
+                                    Anzahl = "## "
                                 End If
 
                                 ArtikelString = Strings.Left(Unterteiler & Statuscode & TischArtikelListe(FolgeArtikelIndex).Bezeichnung & Strings.Space(19), 19) & " "
                                 PreisString = Strings.FormatNumber(TischArtikelListe(FolgeArtikelIndex).Preis, 2).PadLeft(6)
-                                ListBox_Splitt.Items.Add("   " & Anzahlressource & ArtikelString & PreisString)
+                                ListBox_Splitt.Items.Add("   " & Anzahl & ArtikelString & PreisString)
                                 BuchungsID(ZeilenAdresse) = TischArtikelListe(FolgeArtikelIndex).InterneID
                                 ZeilenAdresse = ZeilenAdresse + 1
                                 TischArtikelListe(FolgeArtikelIndex).ListIndex = IDnummer

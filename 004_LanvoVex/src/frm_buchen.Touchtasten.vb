@@ -43,9 +43,9 @@ Partial Public Class frm_buchen
                 If ZeigeAlsNaechstesArtikelInformation Then
                     Dim tempartikelnummer As String = PDAFlexXTasten(i).Artikelnummer
                     Dim tempartikelnummerlisteneintrag As Integer = 0
-                    For macher As Integer = 1 To MaxArtikelAnzahlLoaded
-                        If Artikelliste(macher).Artikelnummer = tempartikelnummer Then
-                            tempartikelnummerlisteneintrag = macher
+                    For zaehler As Integer = 1 To MaxArtikelAnzahlLoaded
+                        If Artikelliste(zaehler).Artikelnummer = tempartikelnummer Then
+                            tempartikelnummerlisteneintrag = zaehler
                             Exit For
                         End If
                     Next
@@ -194,7 +194,7 @@ Partial Public Class frm_buchen
                         btn_Artikelliste_Click(sender, e)
 
                     Case "Allergiker Artikelsuche"
-                        Dim macher As Integer
+                        Dim zaehler As Integer
                         Cursor.Current = Cursors.WaitCursor
                         ' The allergen panel is laid exactly over the key panel.
                         Panel_Allergiker.Left = Panel_Touchtasten.Left
@@ -208,12 +208,12 @@ Partial Public Class frm_buchen
                         ComboBox_Allergiker2.Items.Add("--")
                         ' Allergen slots 1 to 20; empty slots and "keine" are not offered. "--" is
                         ' the first entry of both lists and their preset text.
-                        For macher = 1 To 20
-                            If Allergene(macher) <> "" And Allergene(macher) <> "keine" Then
-                                ComboBox_Allergiker1.Items.Add(Allergene(macher))
-                                ComboBox_Allergiker2.Items.Add(Allergene(macher))
+                        For zaehler = 1 To 20
+                            If Allergene(zaehler) <> "" And Allergene(zaehler) <> "keine" Then
+                                ComboBox_Allergiker1.Items.Add(Allergene(zaehler))
+                                ComboBox_Allergiker2.Items.Add(Allergene(zaehler))
                             End If
-                        Next macher
+                        Next zaehler
                         ComboBox_Allergiker1.Text = "--"
                         ComboBox_Allergiker2.Text = "--"
 
@@ -225,8 +225,8 @@ Partial Public Class frm_buchen
 
                         ' Sets Untertisch to 0 for booking entries 1 to 1000 and resets the
                         ' selected seat (Tischteilungsflag) to 0.
-                        For macher As Integer = 1 To MaxArtikelAufTischEver
-                            TischArtikelListe(macher).Untertisch = 0
+                        For zaehler As Integer = 1 To MaxArtikelAufTischEver
+                            TischArtikelListe(zaehler).Untertisch = 0
                             Tischteilungsflag = 0
                         Next
                         AktualisiereBuchungsListBox()
@@ -263,8 +263,8 @@ Partial Public Class frm_buchen
                         Dim einTischoderMehrBelegt As Boolean = False
                         ' Splitting opens only if one of the loaded booking entries has a
                         ' quantity other than 0.
-                        For macher As Integer = 1 To MaxArtikelAufTischLoaded
-                            If TischArtikelListe(macher).Menge <> 0 Then
+                        For zaehler As Integer = 1 To MaxArtikelAufTischLoaded
+                            If TischArtikelListe(zaehler).Menge <> 0 Then
                                 einTischoderMehrBelegt = True
                                 Exit For
                             End If

@@ -177,13 +177,13 @@ Partial Public Class frm_buchen
     End Sub
 
     Private Sub ListBox_Fernabruf_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox_Fernabruf.SelectedIndexChanged
-        Dim aktA As Integer
+        Dim zielid As Integer
         If ListBox_Fernabruf.SelectedIndex = -1 Then Exit Sub
-        aktA = ListBox_Fernabruf.SelectedIndex + 1
-        If Ferndisplay(aktA).Abruf = False Then
-            Ferndisplay(aktA).Abruf = True
+        zielid = ListBox_Fernabruf.SelectedIndex + 1
+        If Ferndisplay(zielid).Abruf = False Then
+            Ferndisplay(zielid).Abruf = True
         Else
-            Ferndisplay(aktA).Abruf = False
+            Ferndisplay(zielid).Abruf = False
         End If
         ZeigeFernabruf()
     End Sub
@@ -313,20 +313,20 @@ Partial Public Class frm_buchen
         HandschriftAktiv = True
     End Sub
     Function ImageFileToBase64(ByVal FilePath As String) As String
-        Dim mfleArray As FileStream
+        Dim fs As FileStream
         Dim indexArray As Long
         Dim fileLenght As Long
         Dim byteArray() As Byte
-        mfleArray = New FileStream(FilePath, FileMode.Open, FileAccess.Read, FileShare.Read)
-        fileLenght = mfleArray.Length
+        fs = New FileStream(FilePath, FileMode.Open, FileAccess.Read, FileShare.Read)
+        fileLenght = fs.Length
         ' ReDim gives fileLenght + 1 elements, so the upper bound equals the file length. Encoding
         ' GetUpperBound(0) bytes therefore covers exactly the file and leaves out the spare last
         ' element. For example, a 3-byte file gives an array of 4 and 3 encoded bytes.
         ReDim byteArray(fileLenght)
         For indexArray = 0 To fileLenght - 1
-            byteArray(indexArray) = CByte(mfleArray.ReadByte())
+            byteArray(indexArray) = CByte(fs.ReadByte())
         Next indexArray
-        mfleArray.Close()
+        fs.Close()
         Return Convert.ToBase64String(byteArray, 0, byteArray.GetUpperBound(0))
     End Function
    
