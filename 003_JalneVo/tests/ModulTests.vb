@@ -18,14 +18,15 @@ Public Class AntwortServer
                             ' ungelesen hart trennen: der Client bekommt "Connection reset by peer"
                             Threading.Thread.Sleep(200)
                             c.LingerState = New LingerOption(True, 0)
+                            SyncLock Anfragen : Anfragen.Add(anfrage) : End SyncLock
                         Else
                             Do
                                 n = c.Receive(buf)
                                 anfrage &= Cp1252.GetString(buf, 0, n)
                             Loop Until n = 0 OrElse anfrage.EndsWith("|#")
+                            SyncLock Anfragen : Anfragen.Add(anfrage) : End SyncLock
                             c.Send(Cp1252.GetBytes(a))
                         End If
-                        SyncLock Anfragen : Anfragen.Add(anfrage) : End SyncLock
                         c.Close()
                     Next
                 Catch
