@@ -7,6 +7,7 @@ Public Class KasseStandIn
     Private ReadOnly datei As String
     Private ReadOnly zeilen As New System.Collections.Generic.List(Of String)
     Private ReadOnly _port As Integer
+    Private abgleiche As Integer
 
     Public ReadOnly Property Port As Integer
         Get
@@ -47,14 +48,28 @@ Public Class KasseStandIn
         frei.Stop()
         Dim kasse As New KasseStandIn(port, datei, exe)
         If Not kasse.WarteAufAusgabe("Kasse bereit auf 127.0.0.1:" & port, 20000) Then
-            Dim bisher = kasse.Ausgabe()
+            Dim bisher = kasse.Gelesen()
             kasse.Dispose()
             Throw New System.TimeoutException("Kasse nicht gestartet: " & bisher)
         End If
         Return kasse
     End Function
 
+    ' The register prints before it answers, but its output is read here on another thread. A request
+    ' it does not know is answered, and its error line printed, after all that came before: once that
+    ' line is read, so is everything the register printed before the caller's last answer.
     Public Function Ausgabe() As String
+        Dim marke = "ABGLEICH" & System.Threading.Interlocked.Increment(abgleiche)
+        Using c As New System.Net.Sockets.TcpClient("127.0.0.1", _port)
+            Dim anfrage = System.Text.Encoding.ASCII.GetBytes("#" & marke & "|CMD_ABGLEICH|#")
+            c.GetStream().Write(anfrage, 0, anfrage.Length)
+            c.GetStream().ReadByte()
+        End Using
+        WarteAufAusgabe("Fehler " & marke & " ")
+        Return Gelesen()
+    End Function
+
+    Private Function Gelesen() As String
         SyncLock zeilen
             Return String.Join(vbLf, zeilen)
         End SyncLock
@@ -63,8 +78,8 @@ Public Class KasseStandIn
     Public Function WarteAufAusgabe(text As String, Optional ms As Integer = 5000) As Boolean
         Dim ende = System.DateTime.Now.AddMilliseconds(ms)
         Do
-            If Ausgabe().Contains(text) Then Return True
-            If System.DateTime.Now > ende OrElse prozess.HasExited Then Return Ausgabe().Contains(text)
+            If Gelesen().Contains(text) Then Return True
+            If System.DateTime.Now > ende OrElse prozess.HasExited Then Return Gelesen().Contains(text)
             System.Threading.Thread.Sleep(20)
         Loop
     End Function
