@@ -10,7 +10,7 @@ Partial Public Class frm_buchen
         Dim AnzahlOrOption As Double = 0
         Dim Kommentar As String = ""
         Dim BuchungsSatz As Integer = 0
-        Dim pdaTastenIndex As Integer
+        Dim pdaTestenIndex As Integer
 
 
         btn_focus.Focus()
@@ -19,14 +19,14 @@ Partial Public Class frm_buchen
 
         ' Each key page holds 18 slots and the Tag gives the position 1 to 18 on the current page.
         ' For example, page 3, key 5 gives index 5 + 2 * 18 = 41.
-        pdaTastenIndex = CInt(CType(sender, Control).Tag) + ((AktuellePDAEbene - 1) * 18)
+        pdaTestenIndex = CInt(CType(sender, Control).Tag) + ((AktuellePDAEbene - 1) * 18)
         ' Keys with an empty caption are unassigned.
-        If PDAFlexXTasten(pdaTastenIndex).Tastenbeschriftung = "" Then Exit Sub
+        If PDAFlexXTasten(pdaTestenIndex).Tastenbeschriftung = "" Then Exit Sub
 
         '--------------------------------------------------------------------
         ' Artikeltasten 
         '--------------------------------------------------------------------
-        Select Case CInt(PDAFlexXTasten(pdaTastenIndex).Funktionsart)
+        Select Case CInt(PDAFlexXTasten(pdaTestenIndex).Funktionsart)
 
             Case 0
                 DemoTastenZaehler += 1
@@ -35,14 +35,14 @@ Partial Public Class frm_buchen
                 ' check. The counter restarts after 28, so the pattern repeats.
                 If (DemoTastenZaehler = 12 Or DemoTastenZaehler = 28) And Demomodus = True Then
                     MessageBox.Show("In der Demoversion werden willkürlich Artikeltasten deaktiviert. Dies ist zufällig eine davon!", "Demoversion", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
-                    PDAFlexXTasten(pdaTastenIndex).Artikelnummer = ""
-                    PDAFlexXTasten(pdaTastenIndex).Tastenbeschriftung = "DEMO deaktiviert"
-                    PDAFlexXTasten(pdaTastenIndex).Farbe = Color.DarkGray
+                    PDAFlexXTasten(pdaTestenIndex).Artikelnummer = ""
+                    PDAFlexXTasten(pdaTestenIndex).Tastenbeschriftung = "DEMO deaktiviert"
+                    PDAFlexXTasten(pdaTestenIndex).Farbe = Color.DarkGray
                     CType(sender, Control).BackColor = Color.DarkGray
                     CType(sender, Control).Text = "DEMO deaktiviert"
                     If DemoTastenZaehler = 28 Then DemoTastenZaehler = 0
                 End If
-                If PDAFlexXTasten(pdaTastenIndex).Artikelnummer = "" Then Exit Sub
+                If PDAFlexXTasten(pdaTestenIndex).Artikelnummer = "" Then Exit Sub
 
                 '--------------------------------------------------------------------
                 ' Ausgabe Artikelinfo? (falls aktiviert)
@@ -51,7 +51,7 @@ Partial Public Class frm_buchen
                     Dim Artikelnummer As String
                     Dim ArtikelInfoText As String
                     Dim ArtikelListenIndex As Integer = 0
-                    Artikelnummer = PDAFlexXTasten(pdaTastenIndex).Artikelnummer
+                    Artikelnummer = PDAFlexXTasten(pdaTestenIndex).Artikelnummer
                     ' The list is searched from index 1. With no match, the text comes from entry
                     ' 0.
                     For i As Integer = 1 To MaxArtikelAnzahlLoaded
@@ -77,19 +77,19 @@ Partial Public Class frm_buchen
                 ' Only the first matching article is booked, and the key's target page is shown
                 ' only after a match.
                 For i As Integer = 1 To MaxArtikelAnzahlLoaded
-                    If Artikelliste(i).Artikelnummer = PDAFlexXTasten(pdaTastenIndex).Artikelnummer Then
+                    If Artikelliste(i).Artikelnummer = PDAFlexXTasten(pdaTestenIndex).Artikelnummer Then
                         AktuelleArtikelnummer = Artikelliste(i).Artikelnummer
                         AktuelleArtikelbezeichnung = Artikelliste(i).Artikelbezeichnung
 
                         'Lagerstand?
                         If Artikelliste(i).LagerstandAufTaste = True Then
-                            Dim RestBestand As Double = GetLagerStand(PDAFlexXTasten(pdaTastenIndex).Artikelnummer)
+                            Dim RestBestand As Double = GetLagerStand(PDAFlexXTasten(pdaTestenIndex).Artikelnummer)
                             ' Zero or negative stock only changes the caption. Booking below still
                             ' runs.
                             If RestBestand <= 0 Then
-                                CType(sender, Control).Text = PDAFlexXTasten(pdaTastenIndex).Tastenbeschriftung & " (aus)"
+                                CType(sender, Control).Text = PDAFlexXTasten(pdaTestenIndex).Tastenbeschriftung & " (aus)"
                             Else
-                                CType(sender, Control).Text = PDAFlexXTasten(pdaTastenIndex).Tastenbeschriftung & " (noch " & RestBestand.ToString & ")"
+                                CType(sender, Control).Text = PDAFlexXTasten(pdaTestenIndex).Tastenbeschriftung & " (noch " & RestBestand.ToString & ")"
                             End If
                         End If
 
@@ -99,8 +99,8 @@ Partial Public Class frm_buchen
                         ' the key definition.
                         If Artikelliste(i).Modifikator = True Then
                             'Modifikator
-                            If PDAFlexXTasten(pdaTastenIndex).Menge = 0 Then PDAFlexXTasten(pdaTastenIndex).Menge = 1
-                            BucheFolgeArtikel(AktuelleArtikelnummer, PDAFlexXTasten(pdaTastenIndex).Menge, AktiveBuchungsID, "", i)
+                            If PDAFlexXTasten(pdaTestenIndex).Menge = 0 Then PDAFlexXTasten(pdaTestenIndex).Menge = 1
+                            BucheFolgeArtikel(AktuelleArtikelnummer, PDAFlexXTasten(pdaTestenIndex).Menge, AktiveBuchungsID, "", i)
                             lbl_Titel.Text = TischArtikelListe(AktiveBuchungsID).Bezeichnung & " - " & AktuelleArtikelbezeichnung
                             AktualisiereBuchungsListBox()
                             ' BuchungsSatz keeps the Artikelliste index of the booked article. If
@@ -109,16 +109,16 @@ Partial Public Class frm_buchen
                             BuchungsSatz = i
                         Else
                             'Standard
-                            Bucheartikel(i, PDAFlexXTasten(pdaTastenIndex).Menge, -1)
+                            Bucheartikel(i, PDAFlexXTasten(pdaTestenIndex).Menge, -1)
                             AktualisiereBuchungsListBox()
                             BuchungsSatz = i
                         End If
 
 
                         'Zielebene?
-                        If PDAFlexXTasten(pdaTastenIndex).Zielebene <> 0 Then
+                        If PDAFlexXTasten(pdaTestenIndex).Zielebene <> 0 Then
                             ' A Zielebene of 0 keeps the current page.
-                            ZeigeTouchScreenTasten(PDAFlexXTasten(pdaTastenIndex).Zielebene)
+                            ZeigeTouchScreenTasten(PDAFlexXTasten(pdaTestenIndex).Zielebene)
                         End If
                         Exit For
                     End If
@@ -142,7 +142,7 @@ Partial Public Class frm_buchen
                     ' With alternative navigation, each page switch is pushed onto
                     ' NavigationsSeiten. NavigationsTiefe is the index of the top entry.
                     NavigationsTiefe += 1
-                    NavigationsSeiten(NavigationsTiefe) = PDAFlexXTasten(pdaTastenIndex).Zielebene
+                    NavigationsSeiten(NavigationsTiefe) = PDAFlexXTasten(pdaTestenIndex).Zielebene
                 End If
 
                 ' Ergibt aktueller Seitenwechsel einen Seitensprung?
@@ -153,14 +153,14 @@ Partial Public Class frm_buchen
                     NavigationsSeiten(0) = 1
                     NavigationsTiefe = 0
                 End If
-                ZeigeTouchScreenTasten(PDAFlexXTasten(pdaTastenIndex).Zielebene)
+                ZeigeTouchScreenTasten(PDAFlexXTasten(pdaTestenIndex).Zielebene)
 
 
                 '--------------------------------------------------------------------
                 ' FleXX-Touchtasten Funktionen
                 '--------------------------------------------------------------------
             Case 2
-                Dim command As String = PDAFlexXTasten(pdaTastenIndex).Funktionsunterart
+                Dim command As String = PDAFlexXTasten(pdaTestenIndex).Funktionsunterart
                 Select Case command
                     Case "Tisch umsetzen"
                         '--------------------------------------------------------------------
@@ -398,7 +398,7 @@ Partial Public Class frm_buchen
                         If AktuelleArtikelnummer <> "" Then
                             For i As Integer = 1 To MaxArtikelAnzahlLoaded
                                 If Artikelliste(i).Artikelnummer = AktuelleArtikelnummer Then
-                                    Bucheartikel(i, PDAFlexXTasten(pdaTastenIndex).Menge, -1)
+                                    Bucheartikel(i, PDAFlexXTasten(pdaTestenIndex).Menge, -1)
                                     AktualisiereBuchungsListBox()
                                     Exit For
                                 End If
@@ -425,8 +425,8 @@ Partial Public Class frm_buchen
                     Case Else
                         '--------------------------------------------------------------------
                         'Preisebene wechseln
-                        If Strings.Left(PDAFlexXTasten(pdaTastenIndex).Funktionsunterart, 1) = "P" Then
-                            Dim Preis As Integer = CInt(Mid(PDAFlexXTasten(pdaTastenIndex).Funktionsunterart, 2, 3))
+                        If Strings.Left(PDAFlexXTasten(pdaTestenIndex).Funktionsunterart, 1) = "P" Then
+                            Dim Preis As Integer = CInt(Mid(PDAFlexXTasten(pdaTestenIndex).Funktionsunterart, 2, 3))
 
                             Dim PreisBerechtigt As Boolean = PreisebenenBerechtigt(CStr(Preis))
 
@@ -475,7 +475,7 @@ Partial Public Class frm_buchen
                 Dim Splitting As Integer
                 Dim Sperrfehler As String
 
-                Funktion = PDAFlexXTasten(pdaTastenIndex).Funktionsunterart
+                Funktion = PDAFlexXTasten(pdaTestenIndex).Funktionsunterart
 
                 If Funktion = "Z001 Infobeleg" Then
                     'Sonderbehandlung Infobeleg
@@ -529,10 +529,10 @@ Partial Public Class frm_buchen
                     ' Payment keys encode their subtype as a letter, three digits and a caption
                     ' from character 6 on. For example, "Z005 Bar" gives Zahlen "005" and the
                     ' caption "Bar", which is used in the seat question title.
-                    Zahlen = Mid(PDAFlexXTasten(pdaTastenIndex).Funktionsunterart, 2, 3)
+                    Zahlen = Mid(PDAFlexXTasten(pdaTestenIndex).Funktionsunterart, 2, 3)
 
                     'Kontrolle Splitt (kann automatisch vorher entfernt worden sein)
-                    Dim Zahlartname = Strings.Right(PDAFlexXTasten(pdaTastenIndex).Funktionsunterart, PDAFlexXTasten(pdaTastenIndex).Funktionsunterart.Length - 5)
+                    Dim Zahlartname = Strings.Right(PDAFlexXTasten(pdaTestenIndex).Funktionsunterart, PDAFlexXTasten(pdaTestenIndex).Funktionsunterart.Length - 5)
                     ' Zahlarty indexes Zahlungsarten, while Zahlen is passed on as text.
                     Dim Zahlarty As Integer = CInt(Zahlen)
                     Splitting = Tischteilungsflag
